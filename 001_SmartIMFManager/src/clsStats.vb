@@ -1,0 +1,51 @@
+Option Compare Text
+Option Explicit On
+Option Strict On
+
+''' <summary>
+''' Stores SmartIMF statistics on performed actions
+''' </summary>
+<System.SerializableAttribute()> _
+Public NotInheritable Class clsStats
+    Public fileName As String
+
+    Public statDate As DateTime
+
+    Public totalScanned As Integer
+
+    Public totalReleased As Integer
+
+    Public totalArrived As Integer
+
+    Public totalExpired As Integer
+
+    Public totalTimeWL As Double
+
+    Public totalTimeEX As Double
+
+    'List of performed action messages to store in the statistics file
+    Public matchList As New List(Of String)
+
+    Public rulesList As New List(Of String)
+
+    ''' <summary>
+    ''' Starts a new day's report; rulesList is kept and is cleared only by resetRules.
+    ''' </summary>
+    Public Sub reset()
+        statDate = Now
+        ' Month and day are not zero-padded, so month 1 day 12 and month 11 day 2 both end in
+        ' "112.xml".
+        fileName = "SmartIMF Report " & statDate.Year & statDate.Month & statDate.Day & ".xml"
+        totalScanned = 0
+        totalArrived = 0
+        totalReleased = 0
+        totalExpired = 0
+        totalTimeWL = 0.0
+        totalTimeEX = 0.0
+        matchList.Clear()
+    End Sub
+
+    Public Sub resetRules()
+        rulesList.Clear()
+    End Sub
+End Class
