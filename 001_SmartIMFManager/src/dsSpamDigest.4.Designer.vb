@@ -168,6 +168,20 @@ Partial Public Class dsSpamDigest
         End Property
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
+        Public Property u_Enabled() As Boolean
+            Get
+                Try 
+                    Return CType(Me(Me.tabletblADList.u_EnabledColumn),Boolean)
+                Catch e As Global.System.InvalidCastException
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'u_Enabled' in table 'tblADList' is DBNull.", e)
+                End Try
+            End Get
+            Set
+                Me(Me.tabletblADList.u_EnabledColumn) = value
+            End Set
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
         Public Function Isu_NameNull() As Boolean
             Return Me.IsNull(Me.tabletblADList.u_NameColumn)
         End Function
@@ -205,6 +219,16 @@ Partial Public Class dsSpamDigest
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
         Public Sub Setu_HideNull()
             Me(Me.tabletblADList.u_HideColumn) = Global.System.Convert.DBNull
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
+        Public Function Isu_EnabledNull() As Boolean
+            Return Me.IsNull(Me.tabletblADList.u_EnabledColumn)
+        End Function
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
+        Public Sub Setu_EnabledNull()
+            Me(Me.tabletblADList.u_EnabledColumn) = Global.System.Convert.DBNull
         End Sub
     End Class
     

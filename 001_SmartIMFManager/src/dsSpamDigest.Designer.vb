@@ -132,6 +132,8 @@ Partial Public Class dsSpamDigest
         
         Private columnu_Hide As Global.System.Data.DataColumn
         
+        Private columnu_Enabled As Global.System.Data.DataColumn
+        
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
         Public Sub New()
             MyBase.New
@@ -199,6 +201,13 @@ Partial Public Class dsSpamDigest
             End Get
         End Property
         
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
+        Public ReadOnly Property u_EnabledColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnu_Enabled
+            End Get
+        End Property
+        
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.ComponentModel.Browsable(false)>  _
         Public ReadOnly Property Count() As Integer
@@ -260,6 +269,7 @@ Partial Public Class dsSpamDigest
             Me.columnu_Type = MyBase.Columns("u_Type")
             Me.columnu_Domain = MyBase.Columns("u_Domain")
             Me.columnu_Hide = MyBase.Columns("u_Hide")
+            Me.columnu_Enabled = MyBase.Columns("u_Enabled")
         End Sub
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
@@ -274,6 +284,8 @@ Partial Public Class dsSpamDigest
             MyBase.Columns.Add(Me.columnu_Domain)
             Me.columnu_Hide = New Global.System.Data.DataColumn("u_Hide", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnu_Hide)
+            Me.columnu_Enabled = New Global.System.Data.DataColumn("u_Enabled", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnu_Enabled)
             Me.Constraints.Add(New Global.System.Data.UniqueConstraint("Constraint1", New Global.System.Data.DataColumn() {Me.columnu_Email}, false))
             Me.columnu_Email.AllowDBNull = false
             Me.columnu_Email.Unique = true
@@ -282,6 +294,7 @@ Partial Public Class dsSpamDigest
             Me.columnu_Type.Caption = "Type"
             Me.columnu_Domain.Caption = "Domain"
             Me.columnu_Hide.Caption = "Hide"
+            Me.columnu_Enabled.Caption = "Enabled"
         End Sub
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
