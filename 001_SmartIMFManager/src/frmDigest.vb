@@ -331,11 +331,6 @@ Public Class frmDigest
         End If
     End Sub
 
-    Private Function EscapeApostrophe(ByVal sEmail As String) As String
-        EscapeApostrophe = sEmail
-        If sEmail.Contains("'") Then EscapeApostrophe = sEmail.Replace("'", "''")
-    End Function
-
     Private Sub manDomains(ByVal action As String)
         Try
             Dim domains As New List(Of String)

@@ -386,7 +386,7 @@ Public Class frmWhitelistAdd
                 Dim ruleName As String = txtRuleName.Text.Trim
                 ' The name is trimmed and escaped before going into the Select expression, so a
                 ' quote in it cannot break the filter.
-                Dim strFilter As String = "r_Name = '" & EscapeFilter(ruleName) & "'"
+                Dim strFilter As String = "r_Name = '" & EscapeApostrophe(ruleName) & "'"
 
                 'Trap for duplicate rule names
                 Dim ruleLines() As dsWhitelistRules.tblRulesRow
