@@ -108,6 +108,34 @@ Imports System.ComponentModel
         End Set
     End Property
 
+    <CategoryAttribute("2. Manager Settings"), _
+    DescriptionAttribute("Font of the message list"), _
+    DisplayNameAttribute("Font: Message List"), _
+    System.Xml.Serialization.XmlIgnore(), _
+    BrowsableAttribute(True)> _
+    Public Property ListFont() As Drawing.Font
+        Get
+            Return XMLListFont.ToFont
+        End Get
+        Set(ByVal Value As Drawing.Font)
+            XMLListFont = New XmlFont(Value)
+        End Set
+    End Property
+
+    <CategoryAttribute("2. Manager Settings"), _
+    DescriptionAttribute("Font of the message text"), _
+    DisplayNameAttribute("Font: Message Text"), _
+    System.Xml.Serialization.XmlIgnore(), _
+    BrowsableAttribute(True)> _
+    Public Property MsgFont() As Drawing.Font
+        Get
+            Return XMLMsgFont.ToFont
+        End Get
+        Set(ByVal Value As Drawing.Font)
+            XMLMsgFont = New XmlFont(Value)
+        End Set
+    End Property
+
     ''' <summary>
     ''' Counted in messages in the archive folder. It matters only when UseFastMode is set to Auto.
     ''' </summary>
@@ -551,4 +579,43 @@ Imports System.ComponentModel
         Return CType(Me.MemberwiseClone(), clsSettings)
     End Function
 
+End Class
+
+''' <summary>
+''' Drop-down choices of clsSettings.UseFastMode: frmMain compares the stored text with these.
+''' </summary>
+Public Class SpeedModeList
+    Inherits StringConverter
+
+    Public Overrides Function GetStandardValuesSupported(ByVal context As ITypeDescriptorContext) As Boolean
+        Return True
+    End Function
+
+    Public Overrides Function GetStandardValuesExclusive(ByVal context As ITypeDescriptorContext) As Boolean
+        Return True
+    End Function
+
+    Public Overrides Function GetStandardValues(ByVal context As ITypeDescriptorContext) As StandardValuesCollection
+        Return New StandardValuesCollection(New String() {"True", "False", "Auto"})
+    End Function
+End Class
+
+''' <summary>
+''' Drop-down choices of clsSettings.WhitelistAcceptUserRules: None accepts no user rules, Single
+''' and Domain as the property's description says.
+''' </summary>
+Public Class UserWhitelistList
+    Inherits StringConverter
+
+    Public Overrides Function GetStandardValuesSupported(ByVal context As ITypeDescriptorContext) As Boolean
+        Return True
+    End Function
+
+    Public Overrides Function GetStandardValuesExclusive(ByVal context As ITypeDescriptorContext) As Boolean
+        Return True
+    End Function
+
+    Public Overrides Function GetStandardValues(ByVal context As ITypeDescriptorContext) As StandardValuesCollection
+        Return New StandardValuesCollection(New String() {"None", "Single", "Domain"})
+    End Function
 End Class

@@ -18,7 +18,7 @@ Partial Public Class frmMain
         Dim receiverAddress As String = ""
 
         Try
-            Dim emlEncoding As Text.Encoding = Text.Encoding.Default
+            Dim emlEncoding As Text.Encoding = System.Text.Encoding.Default
             If oSettings.UseCodepage = True Then
                 emlEncoding = RFC2047Decoder.getEncodingFromEmail(filePath)
             End If
@@ -421,7 +421,7 @@ Partial Public Class frmMain
         Try
             Dim filePath As String = localPaths.ArchiveFolderPath & "\" & fileName
 
-            Dim emlEncoding As Text.Encoding = Text.Encoding.Default
+            Dim emlEncoding As Text.Encoding = System.Text.Encoding.Default
             If oSettings.UseCodepage = True Then
                 emlEncoding = RFC2047Decoder.getEncodingFromEmail(filePath)
             End If
