@@ -72,7 +72,7 @@ Partial Module mdlGlobal
         s.ExpirySCLEnabled = False
         s.ExpirySCLRating = 7
         s.WhitelistProcessIntervalMINS = 60
-        s.WhitelistAcceptUserRules = "Single"
+        s.WhitelistAcceptUserRules = "None"
         s.MaxReadLines = 50
         s.MaxReadLinesAny = 100
         s.SendEmailStatusReport = False
