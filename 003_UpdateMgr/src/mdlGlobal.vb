@@ -185,14 +185,32 @@ Module mdlGlobal
     '=============================================================================
     Public Function killOpenApp(ByVal sName As String) As Boolean
         Try
-            For Each p As Process In Process.GetProcessesByName(sName)
+            For Each p As Process In appProcesses(sName)
                 p.Kill()
                 p.WaitForExit(10000)
             Next
-            Return Process.GetProcessesByName(sName).Length = 0
+            Return appProcesses(sName).Count = 0
         Catch ex As Exception
             Return False
         End Try
+    End Function
+
+    'Running processes of a program: by name, or, for a program run by Mono (process name mono...), by its .exe among the modules
+    Private Function appProcesses(ByVal sName As String) As List(Of Process)
+        Dim lRet As New List(Of Process)
+        For Each p As Process In Process.GetProcesses()
+            Try
+                If String.Compare(p.ProcessName, sName, True) = 0 Then
+                    lRet.Add(p)
+                ElseIf p.ProcessName.StartsWith("mono") AndAlso p.Id <> Process.GetCurrentProcess.Id Then
+                    For Each m As ProcessModule In p.Modules
+                        If String.Compare(m.ModuleName, sName & ".exe", True) = 0 Then lRet.Add(p) : Exit For
+                    Next
+                End If
+            Catch ex As Exception
+            End Try
+        Next
+        Return lRet
     End Function
 
     '=============================================================================
