@@ -86,7 +86,7 @@ Module mdlGlobal
     Public Function convertVersionInfo(ByVal sVersion As String) As versionStruc
         Dim parts() As String = sVersion.Trim().Split("."c)
         Dim vRet As New versionStruc
-        If parts.Length > 0 Then vRet.major = Integer.Parse(parts(0))
+        vRet.major = Integer.Parse(parts(0))
         If parts.Length > 1 Then vRet.minor = Integer.Parse(parts(1))
         If parts.Length > 2 Then vRet.build = Integer.Parse(parts(2))
         If parts.Length > 3 Then vRet.revision = Integer.Parse(parts(3))
