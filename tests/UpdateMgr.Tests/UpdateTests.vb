@@ -104,25 +104,25 @@ Public Class UpdateTests
         Dim server As String = Directory.CreateDirectory(Path.Combine(dir, "server")).FullName
         File.WriteAllText(Path.Combine(install, "notes.txt"), "old")
         File.WriteAllText(Path.Combine(install, "UpdateMgr.exe"), "running")
-        'installed program 1.0.0.0: a managed exe that exits at once when restarted
-        Dim ab As AssemblyBuilder = AppDomain.CurrentDomain.DefineDynamicAssembly(New AssemblyName("SmartIMFManager") With {.Version = New Version(1, 0, 0, 0)}, AssemblyBuilderAccess.Save, install)
-        Dim tb As TypeBuilder = ab.DefineDynamicModule("SmartIMFManager", "SmartIMFManager.exe").DefineType("P")
+        'installed program 1.0.0.0 (a name no real program has, as the update closes it): a managed exe that exits at once
+        Dim ab As AssemblyBuilder = AppDomain.CurrentDomain.DefineDynamicAssembly(New AssemblyName("UpdTestTarget") With {.Version = New Version(1, 0, 0, 0)}, AssemblyBuilderAccess.Save, install)
+        Dim tb As TypeBuilder = ab.DefineDynamicModule("UpdTestTarget", "UpdTestTarget.exe").DefineType("P")
         Dim mb As MethodBuilder = tb.DefineMethod("Main", MethodAttributes.Public Or MethodAttributes.Static, Nothing, Type.EmptyTypes)
         mb.GetILGenerator().Emit(OpCodes.Ret)
         tb.CreateType()
         ab.SetEntryPoint(mb)
-        ab.Save("SmartIMFManager.exe")
+        ab.Save("UpdTestTarget.exe")
 
         File.WriteAllText(Path.Combine(server, "signal.txt"), "1.0.1.0|1.0.0.0")
         Using zf As New ZipFile
-            zf.AddEntry("manifest.txt", "kill=SmartIMFManager" & vbCrLf & "file=notes.txt" & vbCrLf & "file=UpdateMgr.exe" & vbCrLf &
+            zf.AddEntry("manifest.txt", "kill=UpdTestTarget" & vbCrLf & "file=notes.txt" & vbCrLf & "file=UpdateMgr.exe" & vbCrLf &
                                         "web=page.htm" & vbCrLf & "note=Faster list")
             zf.AddEntry("notes.txt", "new")
             zf.AddEntry("UpdateMgr.exe", "newer")
             zf.AddEntry("web/page.htm", "<p>web</p>")
             zf.Save(Path.Combine(server, "update.zip"))
         End Using
-        oSettings = New clsSettings With {.targetAppName = "SmartIMF Manager", .targetAppFile = Path.Combine(install, "SmartIMFManager.exe"),
+        oSettings = New clsSettings With {.targetAppName = "SmartIMF Manager", .targetAppFile = Path.Combine(install, "UpdTestTarget.exe"),
                                           .dlTargetBase = New Uri(server & "/").AbsoluteUri, .signalFileName = "signal.txt", .updateFileName = "update.zip"}
         appPath = mgrDir
         XMLSettings("save")
