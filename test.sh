@@ -9,11 +9,7 @@ if [ -f stubs/ldap/package.json ] && [ ! -d stubs/ldap/node_modules ]; then
     npm ci --prefix stubs/ldap --no-audit --no-fund >/dev/null
 fi
 
-projects="003_UpdateMgr/src/UpdateMgr.vbproj"
-for p in 001_SmartIMFManager/src/SmartIMFManager.vbproj 002_SmartIMFService/src/SmartIMFService.vbproj stubs/svcctl/SvcCtl.vbproj; do
-    if [ -f "$p" ]; then projects="$projects $p"; fi
-done
-for p in $projects tests/*/*.vbproj; do
+for p in 003_UpdateMgr/src/UpdateMgr.vbproj tests/*/*.vbproj; do
     dotnet build "$p" -nologo -v q -clp:ErrorsOnly
 done
 
@@ -21,7 +17,7 @@ runner="$HOME/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.conso
 dlls=""
 for p in tests/*/*.vbproj; do
     n=$(basename "$p" .vbproj)
-    dlls="$dlls $(dirname "$p")/bin/Debug/net48/$n.dll"
+    dlls="$dlls $(dirname "$p")/bin/Debug/$n.dll"
 done
 log=$(mktemp)
 status=0
