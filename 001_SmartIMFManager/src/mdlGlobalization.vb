@@ -11,9 +11,9 @@ Module mdlGlobalization
 
     ''' <summary>
     ''' Picks the display culture from the language files and creates the English file when no
-    ''' language file exists.
+    ''' language file exists. Returns True on failure.
     ''' </summary>
-    Public Sub initCulture()
+    Public Function initCulture() As Boolean
         Try
             disCulture = "en-US"
             ' On first run, any .resources files in the application folder are moved into the new
@@ -30,7 +30,7 @@ Module mdlGlobalization
                     Call resetLanguage()
                     oSettings.DisplayCulture = disCulture
                     resCultures.Add(disCulture)
-                    Exit Sub
+                    Return False
                 End If
             Else
                 ' When the folder already exists, files in the application folder overwrite those
@@ -78,8 +78,23 @@ Module mdlGlobalization
         Catch ex As Exception
             ' Errors are shown to the user and not rethrown. disCulture stays "en-US" from the
             ' first step.
+#If SERVICE Then
+            postEvent("initCulture() Error", ex.ToString, "error")
+#Else
             MsgBox(ex.ToString)
+#End If
+            Return True
         End Try
+        Return False
+    End Function
+
+    ''' <summary>
+    ''' Culture and resource manager without a form (the Service), for every thread it starts.
+    ''' </summary>
+    Public Sub setLangSupport()
+        Call SetCulture(disCulture)
+        System.Globalization.CultureInfo.DefaultThreadCurrentUICulture = System.Threading.Thread.CurrentThread.CurrentUICulture
+        Call SetResource(resPath)
     End Sub
 
     Public Sub setUIChanges(ByRef frm As Form)

@@ -167,6 +167,144 @@ Public NotInheritable Class clsJobRouter
 
     End Sub ' ShutDown
 
+#Region "Work Loop"
+
+    Private rulesLoaded As Boolean = False
+    Private nextScan As DateTime = DateTime.MinValue
+    Private nextImport As DateTime = DateTime.MinValue
+    Private nextExpiry As DateTime = DateTime.MinValue
+    Private nextStatus As DateTime = DateTime.MinValue
+    Private digestDay As Date = Date.MinValue
+    Private notifyHour As DateTime = DateTime.MinValue
+    Private lastNotify As DateTime = Now
+
+    ''' <summary>
+    ''' Starts the router's thread; called once StartUp has returned True.
+    ''' </summary>
+    Public Sub startThread()
+        thisThread = New Threading.Thread(AddressOf workLoop)
+        thisThread.IsBackground = True
+        thisThread.Start()
+    End Sub
+
+    ''' <summary>
+    ''' Sets which jobs are wanted, starts the watchers, then every PollingIntervalMS starts the
+    ''' jobs whose time has come until STOPflag is set.
+    ''' </summary>
+    Private Sub workLoop()
+        Try
+            mdlGlobal.doWork.StatusReport = mdlGlobal.oSettings.SendEmailStatusReport
+            mdlGlobal.doWork.MsgExpire = mdlGlobal.oSettings.ExpiryEnabled OrElse mdlGlobal.oSettings.ExpirySCLEnabled
+            mdlGlobal.doWork.ImportRule = mdlGlobal.oSettings.WhitelistAcceptUserRules = "single" OrElse mdlGlobal.oSettings.WhitelistAcceptUserRules = "domain"
+            If mdlGlobal.doWork.StatusReport Then
+                mdlGlobal.statusReport.reset()
+                mdlGlobal.statusReportXML("load")
+                nextStatus = mdlGlobal.statusReport.statDate.AddHours(24)
+            End If
+            If Not mdlGlobal.oSettings.CreateDigestAtStartup Then digestDay = Today
+            notifyHour = Today.AddHours(Now.Hour)
+
+            mdlGlobal.StartFSWwhitelist()
+            mdlGlobal.StartFSWRules()
+            If mdlGlobal.oSettings.WritePollEvents Then mdlGlobal.postEvent("Service Process", "JobRouter Thread started", "info")
+
+            Do Until STOPflag
+                routeJobs()
+                Thread.Sleep(mdlGlobal.oSettings.PollingIntervalMS)
+            Loop
+        Catch ex As ThreadAbortException
+        Catch ex As Exception
+            mdlGlobal.postEvent("JobRouter Thread Error", ex.ToString, "error")
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Queues each wanted job whose time has come and that is not in work, then starts each queued
+    ''' job on its own thread.
+    ''' </summary>
+    Friend Sub routeJobs()
+        If (Not rulesLoaded OrElse mdlGlobal.newWhitelistFlag) AndAlso Not mdlGlobal.inWork.RulesLoad AndAlso Not mdlGlobal.inWork.Whitelist Then
+            rulesLoaded = True
+            oRulesLoad.newWhitelist = mdlGlobal.newWhitelistFlag
+            mdlGlobal.inWork.RulesLoad = True
+            jobQ.Enqueue("RulesLoad")
+        End If
+
+        If mdlGlobal.doWork.Whitelist AndAlso Not mdlGlobal.inWork.Whitelist AndAlso Not mdlGlobal.inWork.RulesLoad Then
+            If forceScan OrElse Now >= nextScan Then
+                forceScan = False
+                nextScan = Now.AddMinutes(mdlGlobal.oSettings.WhitelistProcessIntervalMINS)
+                oWhitelist.forceEnqueue = True
+                mdlGlobal.inWork.Whitelist = True
+                jobQ.Enqueue("Whitelist")
+            ElseIf mdlGlobal.emlQ.Count > 0 Then
+                oWhitelist.forceEnqueue = False
+                mdlGlobal.inWork.Whitelist = True
+                jobQ.Enqueue("Whitelist")
+            End If
+        End If
+
+        If mdlGlobal.doWork.ImportRule AndAlso Not mdlGlobal.inWork.ImportRule AndAlso Now >= nextImport Then
+            nextImport = Now.AddMinutes(mdlGlobal.oSettings.WhitelistProcessIntervalMINS)
+            mdlGlobal.inWork.ImportRule = True
+            jobQ.Enqueue("ImportRule")
+        End If
+
+        If mdlGlobal.doWork.MsgExpire AndAlso Not mdlGlobal.inWork.MsgExpire AndAlso Now >= nextExpiry Then
+            nextExpiry = Now.AddHours(mdlGlobal.oSettings.ExpiryProcessIntervalHOURS)
+            mdlGlobal.inWork.MsgExpire = True
+            jobQ.Enqueue("MsgExpire")
+        End If
+
+        If mdlGlobal.doWork.StatusReport AndAlso Not mdlGlobal.inWork.StatusReport AndAlso Now >= nextStatus Then
+            nextStatus = Now.AddHours(24)
+            mdlGlobal.inWork.StatusReport = True
+            jobQ.Enqueue("StatusReport")
+        End If
+
+        ' The daily digest runs once a day; the notify digest at the notify hours, checked once an
+        ' hour, covering the arrivals since the previous notify digest.
+        If Not mdlGlobal.inWork.Digest Then
+            If Today <> digestDay Then
+                digestDay = Today
+                oDigest.isNotify = False
+                mdlGlobal.inWork.Digest = True
+                jobQ.Enqueue("Digest")
+            ElseIf Today.AddHours(Now.Hour) <> notifyHour Then
+                notifyHour = Today.AddHours(Now.Hour)
+                If checkForNotify() Then
+                    oDigest.isNotify = True
+                    oDigest.prevNotifyTime = lastNotify
+                    lastNotify = Now
+                    mdlGlobal.inWork.Digest = True
+                    jobQ.Enqueue("Digest")
+                End If
+            End If
+        End If
+
+        While jobQ.Count > 0
+            Dim jobThread As Threading.Thread = Nothing
+            Select Case jobQ.Dequeue()
+                Case "RulesLoad"
+                    jobThread = New Threading.Thread(AddressOf oRulesLoad.loadWhitelist)
+                Case "Whitelist"
+                    jobThread = New Threading.Thread(AddressOf oWhitelist.processEML)
+                Case "ImportRule"
+                    jobThread = New Threading.Thread(AddressOf oRulesAdd.ruleImport)
+                Case "MsgExpire"
+                    jobThread = New Threading.Thread(AddressOf oMsgExpiry.expireMsgs)
+                Case "StatusReport"
+                    jobThread = New Threading.Thread(AddressOf oStatusReport.sendStatus)
+                Case "Digest"
+                    jobThread = New Threading.Thread(AddressOf oDigest.sendDigest)
+            End Select
+            jobThread.IsBackground = True
+            jobThread.Start()
+        End While
+    End Sub
+
+#End Region
+
 #Region "Event Handlers"
 
     ''' <summary>
