@@ -443,7 +443,7 @@ Public NotInheritable Class clsStatusReport
             ' The message is written as a file into the pickup folder for the local SMTP service
             ' to deliver. Nothing is sent over the network here.
             sclt.PickupDirectoryLocation = localPaths.PickupFolderPath & "\"
-            sclt.DeliveryMethod = Mail.SmtpDeliveryMethod.SpecifiedPickupDirectory
+            sclt.DeliveryMethod = SmtpDeliveryMethod.SpecifiedPickupDirectory
 
             ' The plain-text view is added before the HTML view. Mail clients prefer the last
             ' alternative they can display, so HTML is favoured.

@@ -58,8 +58,8 @@ Partial Module mdlGlobal
     ''' </summary>
     Public Function loadXMLsettings() As Boolean
         Try
-            If Not File.Exists(appPath & "\" & settingsFile) Then Return False
-            Using sr As New StreamReader(appPath & "\" & settingsFile)
+            If Not File.Exists(appPath & "\" & settingsXML) Then Return False
+            Using sr As New StreamReader(appPath & "\" & settingsXML)
                 oSettings = CType(New XmlSerializer(GetType(clsSettings)).Deserialize(sr), clsSettings)
             End Using
             Return oSettings IsNot Nothing
@@ -160,13 +160,6 @@ Partial Module mdlGlobal
     End Sub
 
     ''' <summary>
-    ''' Escapes apostrophes for a quoted literal in a DataTable filter.
-    ''' </summary>
-    Public Function EscapeApostrophe(ByVal value As String) As String
-        Return value.Replace("'", "''")
-    End Function
-
-    ''' <summary>
     ''' The marker was found: records it as an error event and stops the service.
     ''' </summary>
     Public Sub SnapCount()
@@ -217,39 +210,6 @@ Partial Module mdlGlobal
             fswRules.Dispose()
         End If
     End Sub
-
-#End Region
-
-#Region "Shared with the Manager until its mdlGlobal.vb is merged"
-
-    Public Const settingsFile As String = "SmartIMFSettings.xml"
-
-    Public Structure pathStruc
-        Public ArchiveFolderPath As String
-        Public PickupFolderPath As String
-    End Structure
-
-    Public appPath As String = String.Empty
-    Public localPaths As pathStruc
-    Public oSettings As New clsSettings
-    Public encList As New List(Of String)
-
-    Public Function checkPath(ByVal sPath As String) As Boolean
-        Return Directory.Exists(sPath)
-    End Function
-
-    Public Function IsDriveMapped(ByVal sPath As String) As Boolean
-        Try
-            If sPath.Length < 2 OrElse sPath.Substring(1, 1) <> ":" Then Return False
-            Return New DriveInfo(sPath.Substring(0, 1)).DriveType = DriveType.Network
-        Catch ex As Exception
-            Return False
-        End Try
-    End Function
-
-    Public Function getLocalPathFromUNC(ByVal sPath As String) As String
-        Return sPath
-    End Function
 
 #End Region
 
