@@ -14,6 +14,7 @@ const fs = require('fs')
 const path = require('path')
 const ldap = require('ldapjs')
 const Attribute = require('@ldapjs/attribute')
+const { DN } = require('@ldapjs/dn')
 
 const port = parseInt(process.argv[2] || process.env.LDAP_PORT || '10389', 10)
 const dataFile = process.argv[3] || process.env.LDAP_DATA || path.join(__dirname, 'directory.json')
@@ -64,9 +65,25 @@ function send (res, dn, entry, req) {
   res.send(res.createSearchEntry({ objectName: dn, attributes }))
 }
 
-const server = ldap.createServer()
+// Active Directory also takes Windows logon names (DOMAIN\\user, user@domain) as bind names, which
+// ldapjs would refuse as no DN: such a bind goes on as a bind with an empty name.
+function windowsLogonBind (req) {
+  if (req.type !== 'BindRequest') return
+  try { DN.fromString(req.name) } catch (e) {
+    Object.defineProperty(req, 'name', { value: '', writable: true })
+    Object.defineProperty(req, 'dn', { value: '' })
+  }
+}
 
-// Any bind is accepted: anonymous ones (handled by ldapjs) and simple binds with a DN and password.
+const server = ldap.createServer({
+  connectionRouter: conn => {
+    server.newConnection(conn)
+    conn.parser.prependListener('message', windowsLogonBind)
+  }
+})
+
+// Any bind is accepted, as the directory of a domain the machine belongs to would accept the
+// program's own logon: anonymous ones (answered by ldapjs), and simple binds with a name and password.
 server.bind('', (req, res, next) => {
   res.end()
   return next()
