@@ -75,6 +75,8 @@ Module SvcCtl
 
     Private Sub startService()
         If servicePid() > 0 Then Return
+        ' mono-service refuses to start beside a lock file left by a service that was killed.
+        File.Delete(lockFile)
         Dim psi As New ProcessStartInfo("mono-service", "-l:" & lockFile & " -d:" & installPath & " SmartIMFService.exe")
         psi.UseShellExecute = False
         psi.WorkingDirectory = installPath
