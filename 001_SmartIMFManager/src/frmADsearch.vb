@@ -112,7 +112,7 @@ Public Class frmADsearch
 
                 Using Search As New System.DirectoryServices.DirectorySearcher(ent)
                     Search.SearchScope = SearchScope.Subtree
-                    Search.Filter = "(&(&(& (mailnickname=*) (| (&(objectCategory=person)(objectClass=user)(|(homeMDB=*)(msExchHomeServerName=*)))(objectCategory=group)(objectCategory=publicFolder) ))))"
+                    Search.Filter = "(&(&(&(mailnickname=*)(|(&(objectCategory=person)(objectClass=user)(|(homeMDB=*)(msExchHomeServerName=*)))(objectCategory=group)(objectCategory=publicFolder)))))"
 
                     Search.PropertiesToLoad.Add("cn")
                     Search.PropertiesToLoad.Add("proxyAddresses")
@@ -120,8 +120,8 @@ Public Class frmADsearch
                     ' Only property names come back in each result, so values are read through
                     ' GetDirectoryEntry.
                     Search.PropertyNamesOnly = True
-                    Search.Sort.PropertyName = "cn"
-                    Search.Sort.Direction = SortDirection.Ascending
+                    ' Mono's DirectorySearcher has no Sort (it throws NotImplementedException), so the
+                    ' results come in the directory's order; Mono's filter parser takes no blanks between terms.
                     Dim proxyArray() As String
                     Dim proxyDom As New List(Of String)
                     Using userLIst As System.DirectoryServices.SearchResultCollection = Search.FindAll()

@@ -455,15 +455,15 @@ Public Class frmDigest
                 Using DS As New DirectoryServices.DirectorySearcher(DE)
                     With DS
                         .SearchScope = DirectoryServices.SearchScope.Subtree
-                        .Filter = "(&(&(& (mailnickname=*) (| (&(objectCategory=person)(objectClass=user)(|(homeMDB=*)(msExchHomeServerName=*)))(objectCategory=group)(objectCategory=publicFolder) ))))"
+                        .Filter = "(&(&(&(mailnickname=*)(|(&(objectCategory=person)(objectClass=user)(|(homeMDB=*)(msExchHomeServerName=*)))(objectCategory=group)(objectCategory=publicFolder)))))"
                         .PropertiesToLoad.Add("cn")
                         .PropertiesToLoad.Add("proxyAddresses")
                         .PropertiesToLoad.Add("objectCategory")
                         ' With PropertyNamesOnly the results carry no values. Each value below is
                         ' therefore read through GetDirectoryEntry.
                         .PropertyNamesOnly = True
-                        .Sort.PropertyName = "cn"
-                        .Sort.Direction = DirectoryServices.SortDirection.Ascending
+                        ' Mono's DirectorySearcher has no Sort (it throws NotImplementedException), so the
+                        ' results come in the directory's order; Mono's filter parser takes no blanks between terms.
                         ' A non-zero PageSize turns on a paged search, so directories with more
                         ' objects than one server page still return every match.
                         .PageSize = 500

@@ -26,7 +26,7 @@ Public Class frmFilter
 
                     ' This matches objects with a mail nickname that are either users with a
                     ' mailbox store or server, groups, or public folders.
-                    search.Filter = "(&(&(& (mailnickname=*) (| (&(objectCategory=person)(objectClass=user)(|(homeMDB=*)(msExchHomeServerName=*)))(objectCategory=group)(objectCategory=publicFolder) ))))"
+                    search.Filter = "(&(&(&(mailnickname=*)(|(&(objectCategory=person)(objectClass=user)(|(homeMDB=*)(msExchHomeServerName=*)))(objectCategory=group)(objectCategory=publicFolder)))))"
 
                     search.PropertiesToLoad.Add("cn")
                     search.PropertiesToLoad.Add("proxyAddresses")
@@ -34,8 +34,8 @@ Public Class frmFilter
                     ' GetDirectoryEntry, which binds each result separately.
                     search.PropertyNamesOnly = True
 
-                    search.Sort.PropertyName = "cn"
-                    search.Sort.Direction = DirectoryServices.SortDirection.Ascending
+                    ' Mono's DirectorySearcher has no Sort (it throws NotImplementedException), so the
+                    ' results come in the directory's order; Mono's filter parser takes no blanks between terms.
 
                     Using mySearchResultColl As DirectoryServices.SearchResultCollection = search.FindAll()
                         ' update list of DL's

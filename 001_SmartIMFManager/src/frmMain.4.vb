@@ -492,15 +492,15 @@ Partial Public Class frmMain
                     adSearch.SearchScope = SearchScope.Subtree
                     ' Matches entries that have a mailnickname and are mailbox users, groups or
                     ' public folders.
-                    adSearch.Filter = "(&(&(& (mailnickname=*) (| (&(objectCategory=person)(objectClass=user)(|(homeMDB=*)(msExchHomeServerName=*)))(objectCategory=group)(objectCategory=publicFolder) ))))"
+                    adSearch.Filter = "(&(&(&(mailnickname=*)(|(&(objectCategory=person)(objectClass=user)(|(homeMDB=*)(msExchHomeServerName=*)))(objectCategory=group)(objectCategory=publicFolder)))))"
                     adSearch.PropertiesToLoad.Add("cn")
                     adSearch.PropertiesToLoad.Add("proxyAddresses")
                     adSearch.PropertiesToLoad.Add("objectCategory")
                     ' Results carry property names only, so proxyAddresses is read again from each
                     ' entry's own DirectoryEntry below.
                     adSearch.PropertyNamesOnly = True
-                    adSearch.Sort.PropertyName = "cn"
-                    adSearch.Sort.Direction = SortDirection.Ascending
+                    ' Mono's DirectorySearcher has no Sort (it throws NotImplementedException), so the
+                    ' results come in the directory's order; Mono's filter parser takes no blanks between terms.
 
                     Using adResults As SearchResultCollection = adSearch.FindAll
                         Dim currEntry As SearchResult

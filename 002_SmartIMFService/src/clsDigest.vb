@@ -773,7 +773,7 @@ Public NotInheritable Class clsDigest
                     objSearcher.SearchScope = SearchScope.Subtree
                     ' Matches mail-enabled mailbox users, groups and public folders, identified by
                     ' a mailnickname value plus homeMDB or msExchHomeServerName for persons.
-                    objSearcher.Filter = "(&(&(& (mailnickname=*) (| (&(objectCategory=person)(objectClass=user)(|(homeMDB=*)(msExchHomeServerName=*)))(objectCategory=group)(objectCategory=publicFolder) ))))"
+                    objSearcher.Filter = "(&(&(&(mailnickname=*)(|(&(objectCategory=person)(objectClass=user)(|(homeMDB=*)(msExchHomeServerName=*)))(objectCategory=group)(objectCategory=publicFolder)))))"
                     objSearcher.PropertiesToLoad.Add("cn")
                     objSearcher.PropertiesToLoad.Add("proxyAddresses")
                     'returns the objectCategory so users, groups and public folders can be told apart
@@ -783,10 +783,10 @@ Public NotInheritable Class clsDigest
                     objSearcher.PropertyNamesOnly = True
 
                     'sorts users by cn
-                    objSearcher.Sort.PropertyName = "cn"
+                    ' Mono's DirectorySearcher has no Sort (it throws NotImplementedException), so the
+                    ' results come in the directory's order; Mono's filter parser takes no blanks between terms.
                     ' Results are sorted by cn, and the page size of 500 set below makes FindAll
                     ' page through more entries than one server result limit.
-                    objSearcher.Sort.Direction = SortDirection.Ascending
 
                     'get 500 users per query page
                     objSearcher.PageSize = 500
