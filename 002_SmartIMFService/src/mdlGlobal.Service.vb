@@ -125,7 +125,7 @@ Partial Module mdlGlobal
         End If
         If sender.Length = 0 Then
             Dim domain As String = Net.NetworkInformation.IPGlobalProperties.GetIPGlobalProperties().DomainName
-            If String.IsNullOrEmpty(domain) Then domain = Environment.MachineName
+            If Uri.CheckHostName(domain) <> UriHostNameType.Dns Then domain = Environment.MachineName
             sender = "postmaster@" & domain
         End If
         Return New Net.Mail.MailAddress(sender)
