@@ -120,7 +120,7 @@ Partial Module mdlGlobal
                     End Using
                 End Using
             Catch ex As Exception
-                postEvent("getValidSender", ex.Message, "info")
+                If oSettings.WritePollEvents Then postEvent("getValidSender", ex.Message, "info")
             End Try
         End If
         If sender.Length = 0 Then
