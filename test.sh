@@ -9,7 +9,7 @@ if [ -f stubs/ldap/package.json ] && [ ! -d stubs/ldap/node_modules ]; then
     npm ci --prefix stubs/ldap --no-audit --no-fund >/dev/null
 fi
 
-for p in 003_UpdateMgr/src/UpdateMgr.vbproj tests/*/*.vbproj; do
+for p in */src/*.vbproj stubs/svcctl/*.vbproj tests/*/*.vbproj; do
     dotnet build "$p" -nologo -v q -clp:ErrorsOnly
 done
 
@@ -23,7 +23,7 @@ log=$(mktemp)
 status=0
 mono "$runner" $dlls -parallel none -noshadow 2>&1 | tee "$log" || status=$?
 # Each assembly's summary line reads "  Name  Total: T, Errors: E, Failed: F, Skipped: S, Time: ..."
-awk '/Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+, Skipped: [0-9]+/ {
+awk '/Total: +[0-9]+, Errors: +[0-9]+, Failed: +[0-9]+, Skipped: +[0-9]+/ {
         for (i = 1; i <= NF; i++) { v = $(i + 1); gsub(",", "", v)
             if ($i == "Total:") t += v; if ($i == "Errors:") e += v
             if ($i == "Failed:") f += v; if ($i == "Skipped:") s += v }
