@@ -73,6 +73,10 @@ Public Class frmWhiteList
     End Sub
 
     Private Sub Cancel_Button_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Cancel_Button.Click
+        ' A row a grid has begun and not ended (Mono's grid begins one on its empty last row) is
+        ' dropped first: RejectChanges cannot re-enable the constraints over a rule without a name.
+        TblRuleLinesBS.CancelEdit()
+        TblRulesBS.CancelEdit()
         DsWhitelistRules.RejectChanges()
         Me.DialogResult = DialogResult.Cancel
     End Sub

@@ -1,0 +1,450 @@
+Imports System.IO
+Imports System.Reflection
+Imports System.Threading
+Imports System.Windows.Forms
+Imports Microsoft.Win32
+Imports SmartIMFManager
+Imports Xunit
+
+''' <summary>
+''' The dialogs that frmMain's menus open, run from its menu items as a user does: a timer answers
+''' each dialog once it shows (as the user would) and every message box, noting its text.
+''' </summary>
+Public Class DialogTests
+    Implements IDisposable
+
+    Private ReadOnly dir As String = Path.Combine(Path.GetTempPath(), "smartimf-dlg-" & Guid.NewGuid().ToString("N"))
+    Private ReadOnly archive As String = Path.Combine(dir, "archive")
+    Private ReadOnly pickup As String = Path.Combine(dir, "pickup")
+    Private ReadOnly frm As frmMain
+    Private ReadOnly steps As New Dictionary(Of String, Action(Of Object))
+    Private ReadOnly answers As New Queue(Of DialogResult)
+    Private ReadOnly msgs As New List(Of String)
+    Private ReadOnly failures As New List(Of Exception)
+    Private WithEvents pump As New System.Windows.Forms.Timer With {.Interval = 50}
+
+    Public Sub New()
+        Directory.CreateDirectory(archive)
+        Directory.CreateDirectory(pickup)
+        SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
+        ' As frmMain_Load: install folder (also the current folder), settings, language, licence.
+        appPath = dir & "\"
+        Directory.SetCurrentDirectory(dir)
+        resPath = dir & "\lang"
+        resCultures.Clear()
+        XMLsettings("load")
+        oSettings.ArchiveFolderPath = archive
+        oSettings.PickupFolderPath = pickup
+        XMLsettings("save")
+        initCulture()
+        listXML("load")
+        digestShowLink = False
+        rFlag = False
+        encList = RFC2047Decoder.getEncodingList()
+        frm = SmartIMFManager.My.MyProject.Forms.frmMain
+        setUIChanges(frm)
+        Dim gridHandle As IntPtr = frm.dgvSpam.Handle
+        File.WriteAllText(Path.Combine(archive, "old.EML"), "From: ""Alice"" <alice@example.org>" & vbCrLf & "To: <bob@corp.local>" & vbCrLf & "Subject: Cheap watches" & vbCrLf & vbCrLf & "Buy now." & vbCrLf)
+        File.WriteAllText(Path.Combine(archive, "new.EML"), "From: carol@spam.test" & vbCrLf & "To: dave@corp.local" & vbCrLf & "Subject: Hello" & vbCrLf & vbCrLf & "Hi." & vbCrLf)
+        File.SetLastWriteTime(Path.Combine(archive, "old.EML"), Now.AddDays(-2))
+        Click(frm.mnuRefreshList)
+        pump.Start()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        pump.Dispose()
+        SmartIMFManager.My.MyProject.Forms.frmMain = Nothing
+        Directory.SetCurrentDirectory(Path.GetTempPath())
+        Directory.Delete(dir, True)
+        Assert.Empty(failures)
+    End Sub
+
+    ' Plays the user's part in whichever dialog is showing.
+    Private Sub pump_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles pump.Tick
+        Dim shown As Form = Nothing
+        For Each f As Form In Application.OpenForms
+            ' Mono's own mark that the form's Load has ended and it is on screen.
+            Dim onScreen As Boolean = CBool(GetType(Form).GetField("shown_raised", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f))
+            If onScreen AndAlso (f.GetType.Name = "MessageBoxForm" OrElse steps.ContainsKey(f.GetType.Name)) Then shown = f
+        Next
+        If shown Is Nothing Then Return
+        If shown.GetType.Name = "MessageBoxForm" Then
+            msgs.Add(CStr(shown.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(shown)))
+            shown.DialogResult = If(answers.Count > 0, answers.Dequeue(), DialogResult.OK)
+        Else
+            ' Run from the message loop, so that the timer goes on answering the message boxes
+            ' and dialogs that the step opens; a failed step closes its dialog.
+            Dim act As Action(Of Object) = steps(shown.GetType.Name)
+            steps.Remove(shown.GetType.Name)
+            shown.BeginInvoke(Sub()
+                                  Try
+                                      act(shown)
+                                  Catch ex As Exception
+                                      failures.Add(ex)
+                                      shown.Close()
+                                  End Try
+                              End Sub)
+        End If
+    End Sub
+
+    Private Sub OnShown(Of T As Form)(ByVal act As Action(Of T))
+        steps(GetType(T).Name) = Sub(f) act(DirectCast(f, T))
+    End Sub
+
+    ' Clicks a command; a command that reloads the list is waited for.
+    Private Sub Click(ByVal item As ToolStripItem)
+        item.PerformClick()
+        Dim waited As Integer = 0
+        Do Until frm.loadMsg OrElse waited > 10000
+            Application.DoEvents()
+            Thread.Sleep(20)
+            waited += 20
+        Loop
+    End Sub
+
+    ' The rules file's rules, or its lines as "field|value".
+    Private Function Rules(Optional ByVal table As String = "tblRules") As String()
+        Using ds As New dsWhitelistRules
+            ds.ReadXml(Path.Combine(dir, "WhitelistRules.xml"), XmlReadMode.IgnoreSchema)
+            Return (From r As DataRow In ds.Tables(table).Rows Select CStr(If(table = "tblRules", r("r_Name"), r("l_Field") & "|" & r("l_SearchValue")))).ToArray
+        End Using
+    End Function
+
+    Private Sub WriteRules(ByVal file As String, ByVal name As String)
+        Using ds As New dsWhitelistRules
+            ds.tblRules.Rows.Add(Nothing, name, True)
+            ds.WriteXml(Path.Combine(dir, file), XmlWriteMode.WriteSchema)
+        End Using
+    End Sub
+
+    Private Function Settings() As String
+        Return File.ReadAllText(Path.Combine(dir, settingsXML))
+    End Function
+
+    <Fact>
+    Public Sub OptionsOkSavesTheSettingsAndRefreshesTheList()
+        Dim cultures As New List(Of String)
+        OnShown(Of frmOptions)(Sub(f)
+                                   cultures.AddRange(f.cboCulture.Items.Cast(Of String))
+                                   oSettings.UseFastMode = "True"
+                                   f.OK_Button.PerformClick()
+                               End Sub)
+        Click(frm.mnuOptions)
+        Assert.Equal({"English (en-US)"}, cultures)
+        Assert.Contains("<UseFastMode>True</UseFastMode>", Settings())
+        ' The refresh reloads the list in fast mode: file names stand in for the subjects.
+        Assert.Equal("new.EML", frm.dgvSpam.Rows(0).Cells("colHeaderSUBJECT").Value.ToString)
+    End Sub
+
+    <Fact>
+    Public Sub OptionsCancelRestoresTheSettings()
+        OnShown(Of frmOptions)(Sub(f)
+                                   oSettings.ArchiveFolderPath = Path.Combine(dir, "elsewhere")
+                                   f.Cancel_Button.PerformClick()
+                               End Sub)
+        frm.mnuOptions.PerformClick()
+        Assert.Equal(archive, oSettings.ArchiveFolderPath)
+        Assert.Contains(archive, Settings())
+    End Sub
+
+    <Fact>
+    Public Sub TestPickupWritesTheTestMail()
+        OnShown(Of frmOptions)(Sub(f)
+                                   answers.Enqueue(DialogResult.Yes)
+                                   f.cmdTestPickup.PerformClick()
+                                   f.Cancel_Button.PerformClick()
+                               End Sub)
+        frm.mnuOptions.PerformClick()
+        Dim mail As String = Directory.GetFiles(pickup, "smartIMF*.eml").Single()
+        Assert.Contains("Pickup Folder Test: Success", File.ReadAllText(mail))
+    End Sub
+
+    <Fact>
+    Public Sub FilterShowAllAndApplyLastFilterAfterARestart()
+        OnShown(Of frmFilter)(Sub(f)
+                                  f.rbFilterFROM.Checked = True
+                                  f.txtFilter.Text = "Carol"
+                                  f.OK_Button.PerformClick()
+                              End Sub)
+        frm.mnuFilter.PerformClick()
+        Assert.Equal(1, frm.dgvSpam.Rows.Count)
+        Assert.Contains("<LastViewFilter>HeaderFROM like '*carol*'</LastViewFilter>", Settings())
+
+        frm.mnuShowAll.PerformClick()
+        Assert.Equal(2, frm.dgvSpam.Rows.Count)
+
+        XMLsettings("load")
+        Click(frm.mnuRefreshList)
+        Assert.True(frm.mnuApplyLastFilter.Enabled)
+        frm.mnuApplyLastFilter.PerformClick()
+        Assert.Equal("carol@spam.test", frm.dgvSpam.Rows(0).Cells("colHeaderFROM").Value.ToString)
+        Assert.Equal(1, frm.dgvSpam.Rows.Count)
+    End Sub
+
+    <Fact>
+    Public Sub FilterRefusesAnEmptyFromValue()
+        OnShown(Of frmFilter)(Sub(f)
+                                  f.rbFilterFROM.Checked = True
+                                  f.OK_Button.PerformClick()
+                                  Assert.True(f.Visible)
+                                  f.Cancel_Button.PerformClick()
+                              End Sub)
+        frm.mnuFilter.PerformClick()
+        Assert.Contains(getString("0247"), msgs)
+        Assert.Equal(2, frm.dgvSpam.Rows.Count)
+        Assert.Contains("<LastViewFilter />", Settings())
+    End Sub
+
+    <Fact>
+    Public Sub WhitelistEditorAddsEditsAndDeletesRulesAndLines()
+        Dim fields As Integer
+        OnShown(Of frmWhiteList)(Sub(f)
+                                     ' Into the tables the grids show (Mono's grid fails on its own new row).
+                                     Dim id As Object = f.DsWhitelistRules.tblRules.Rows.Add(Nothing, "Friends", True)("r_ID")
+                                     For Each v As String In {"carol@spam\.test", "alice@"}
+                                         f.DsWhitelistRules.tblRuleLines.Rows.Add(Nothing, id, "From:", v, True)
+                                     Next
+                                     f.OK_Button.PerformClick()
+                                 End Sub)
+        frm.mnuWhitelistRules.PerformClick()
+        Assert.Equal({"From:|carol@spam\.test", "From:|alice@"}, Rules("tblRuleLines"))
+        Assert.True(File.Exists(Path.Combine(dir, "BACKUP-WhitelistRules.xml")))
+
+        OnShown(Of frmWhiteList)(Sub(f)
+                                     fields = f.DsWhitelistRules.tblHeaderFields.Count
+                                     f.DsWhitelistRules.tblRules.Rows(0)("r_Name") = "Friends 2"
+                                     f.DsWhitelistRules.tblRuleLines.Rows(1).Delete()
+                                     f.OK_Button.PerformClick()
+                                 End Sub)
+        frm.tsbWhitelistRules.PerformClick()
+        ' The header field list is seeded once, not again on each opening.
+        Assert.Equal(13, fields)
+        Assert.Equal({"Friends 2"}, Rules())
+        Assert.Equal({"From:|carol@spam\.test"}, Rules("tblRuleLines"))
+    End Sub
+
+    <Fact>
+    Public Sub AddToWhitelistRefusesARuleWithoutAName()
+        frm.dgvSpam.CurrentCell = frm.dgvSpam.Rows(1).Cells(1)
+        OnShown(Of frmWhitelistAdd)(Sub(f)
+                                        f.txtRuleName.Text = " "
+                                        f.OK_Button.PerformClick()
+                                        Assert.True(f.Visible)
+                                        f.Cancel_Button.PerformClick()
+                                    End Sub)
+        frm.mnxWhitelist.PerformClick()
+        Assert.Equal({getString("0252")}, msgs)
+        Assert.Empty(Rules())
+    End Sub
+
+    <Fact>
+    Public Sub AnUnreadableRulesFileIsRestoredFromItsBackup()
+        WriteRules("BACKUP-WhitelistRules.xml", "Saved")
+        File.WriteAllText(Path.Combine(dir, "WhitelistRules.xml"), "not xml")
+        Dim shown As String = ""
+        answers.Enqueue(DialogResult.Yes)
+        OnShown(Of frmWhiteList)(Sub(f)
+                                     shown = CStr(f.DsWhitelistRules.tblRules.Rows(0)("r_Name"))
+                                     f.Cancel_Button.PerformClick()
+                                 End Sub)
+        frm.mnuWhitelistRules.PerformClick()
+        Assert.Equal(getString("0243"), msgs(0))
+        Assert.Equal("Saved", shown)
+        Assert.Equal({"Saved"}, Rules())
+        Assert.Equal("not xml", File.ReadAllText(Path.Combine(dir, "BAD-WhitelistRules.xml")))
+    End Sub
+
+    <Fact>
+    Public Sub AddToWhitelistSavesTheCheckedLinesAndOpensTheEditor()
+        Dim values As New List(Of String)
+        Dim editorRules As New List(Of String)
+        frm.dgvSpam.CurrentCell = frm.dgvSpam.Rows(1).Cells(1)
+        OnShown(Of frmWhitelistAdd)(Sub(f)
+                                        values.AddRange(From r As DataGridViewRow In f.dgvFields.Rows Select CStr(r.Cells("Value").Value))
+                                        f.dgvFields.Rows(3).Cells("Use").Value = True
+                                        f.txtRuleName.Text = "Alice"
+                                        f.cbxOpenWhitelist.Checked = True
+                                        f.OK_Button.PerformClick()
+                                    End Sub)
+        OnShown(Of frmWhiteList)(Sub(f)
+                                     editorRules.AddRange(From r As DataRow In f.DsWhitelistRules.tblRules.Rows Select CStr(r("r_Name")))
+                                     f.OK_Button.PerformClick()
+                                 End Sub)
+        frm.mnxWhitelist.PerformClick()
+        Assert.Equal({"Alice <alice@example.org>", "bob@corp.local", "", "Cheap watches"}, values.Take(4))
+        Assert.Equal({"Alice"}, editorRules)
+        Assert.Equal({"From:|Alice <alice@example.org>", "Subject:|Cheap watches"}, Rules("tblRuleLines"))
+        Assert.True(File.Exists(Path.Combine(dir, "BACKUP-WhitelistRules.xml")))
+    End Sub
+
+    <Fact>
+    Public Sub AddToWhitelistRefusesADuplicateRuleName()
+        WriteRules("WhitelistRules.xml", "Alice")
+        frm.dgvSpam.CurrentCell = frm.dgvSpam.Rows(1).Cells(1)
+        OnShown(Of frmWhitelistAdd)(Sub(f)
+                                        f.txtRuleName.Text = "Alice"
+                                        f.OK_Button.PerformClick()
+                                        Assert.True(f.Visible)
+                                        f.Cancel_Button.PerformClick()
+                                    End Sub)
+        frm.mnxWhitelist.PerformClick()
+        Assert.Equal({getString("0165")}, msgs)
+        Assert.Equal({"Alice"}, Rules())
+        Assert.Empty(Rules("tblRuleLines"))
+    End Sub
+
+    <Fact>
+    Public Sub ImportWhitelistFromACsvFileCountsTheSenders()
+        Dim csv As String = Path.Combine(dir, "senders.csv")
+        File.WriteAllText(csv, "a@x.test" & vbCrLf & vbCrLf & "b@y.test" & vbCrLf)
+        ' The dialog opens on the desktop (here the test folder, through Mono's XDG variable); the
+        ' file name is typed into its name box and Open pressed.
+        Environment.SetEnvironmentVariable("XDG_DESKTOP_DIR", dir)
+        steps("DialogForm") = Sub(f)
+                                  Dim ctl As Control() = Controls(DirectCast(f, Control)).ToArray
+                                  ctl.Where(Function(c) c.GetType Is GetType(ComboBox))(1).Text = "senders.csv"
+                                  ctl.OfType(Of Button).First(Function(b) b.Text = "Open").PerformClick()
+                              End Sub
+        frm.mnuWhitelistRulesImportCSV.PerformClick()
+        Environment.SetEnvironmentVariable("XDG_DESKTOP_DIR", Nothing)
+        Assert.StartsWith("2/2 ", msgs.Single())
+        Assert.Equal({"FROM: a@x.test", "FROM: b@y.test"}, Rules())
+    End Sub
+
+    Private Shared Iterator Function Controls(ByVal c As Control) As IEnumerable(Of Control)
+        For Each child As Control In c.Controls
+            Yield child
+            For Each grand As Control In Controls(child)
+                Yield grand
+            Next
+        Next
+    End Function
+
+    <Fact>
+    Public Sub ImportWhitelistFromTheIMFCompanionKeyOnlyWhenItHoldsValues()
+        Const keyName As String = "Software\VB and VBA Program Settings\IMFcompanion\Tolerate"
+        Assert.False(frm.mnuWhitelistRulesImportIMFCompanion.Enabled)
+        Try
+            Registry.CurrentUser.CreateSubKey(keyName).SetValue("c@z.test", "1")
+            Click(frm.mnuRefreshList)
+            Assert.True(frm.mnuWhitelistRulesImportIMFCompanion.Enabled)
+            frm.mnuWhitelistRulesImportIMFCompanion.PerformClick()
+        Finally
+            Registry.CurrentUser.DeleteSubKeyTree("Software\VB and VBA Program Settings\IMFcompanion")
+        End Try
+        Assert.StartsWith("1/1 ", msgs(1))
+        Assert.Equal({"FROM: c@z.test"}, Rules())
+    End Sub
+
+    <Fact>
+    Public Sub SpamDigestSavesTheSettingsWithABackup()
+        Dim adRows As Integer = -1
+        OnShown(Of frmDigest)(Sub(f)
+                                  adRows = f.dgvADList.Rows.Count
+                                  f.chkDigestEnabled.Checked = True
+                                  f.txtGlobalEmail.Text = "Digest@corp.local"
+                                  f.chkEnableNotify.Checked = True
+                                  f.chkMON.Checked = True
+                                  f.clbMON.SetItemChecked(f.clbMON.Items.IndexOf("0800"), True)
+                                  f.OK_Button.PerformClick()
+                              End Sub)
+        frm.mnuSpamDigest.PerformClick()
+        ' No directory here: its list stays empty and the form still saves.
+        Assert.Equal(0, adRows)
+        Dim saved As String = File.ReadAllText(Path.Combine(dir, "SpamDigest.xml"))
+        Assert.Contains("<g_GlobalEmail>digest@corp.local</g_GlobalEmail>", saved)
+        Assert.Contains("<n_MONhours>0800|</n_MONhours>", saved)
+        Assert.True(File.Exists(Path.Combine(dir, "BACKUP-SpamDigest.xml")))
+    End Sub
+
+    <Fact>
+    Public Sub AnUnreadableSpamDigestIsRestoredFromItsBackup()
+        Using ds As New dsSpamDigest
+            ds.tblGlobal.Rows.Add("saved@corp.local", False, False, "false", "None", False, True, False, False)
+            ds.WriteXml(Path.Combine(dir, "BACKUP-SpamDigest.xml"), XmlWriteMode.WriteSchema)
+        End Using
+        File.WriteAllText(Path.Combine(dir, "SpamDigest.xml"), "not xml")
+        Dim shown As String = ""
+        answers.Enqueue(DialogResult.Yes)
+        OnShown(Of frmDigest)(Sub(f)
+                                  shown = f.txtGlobalEmail.Text
+                                  f.Cancel_Button.PerformClick()
+                              End Sub)
+        frm.mnuSpamDigest.PerformClick()
+        Assert.Equal("saved@corp.local", shown)
+        Assert.Contains("saved@corp.local", File.ReadAllText(Path.Combine(dir, "SpamDigest.xml")))
+        Assert.Equal("not xml", File.ReadAllText(Path.Combine(dir, "BAD-SpamDigest.xml")))
+    End Sub
+
+    <Fact>
+    Public Sub StatusCheckShowsTheDayStatistics()
+        Dim stats As New clsStats
+        stats.reset()
+        stats.totalReleased = 4
+        stats.matchList.Add("Released new.EML")
+        Using fs As New FileStream(Path.Combine(dir, stats.fileName), FileMode.Create)
+            Dim xs As New Xml.Serialization.XmlSerializer(GetType(clsStats))
+            xs.Serialize(fs, stats)
+        End Using
+        Dim text As String = ""
+        OnShown(Of frmStatus)(Sub(f)
+                                  text = f.txtStats.Text
+                                  f.OK_Button.PerformClick()
+                              End Sub)
+        frm.mnuStatusCheck.PerformClick()
+        Assert.Contains("Messages released: 4", text)
+        Assert.Contains("Released new.EML", text)
+    End Sub
+
+    <Fact>
+    Public Sub AboutShowsTheTrialDaysOpensCreditsAndRefusesAWrongKey()
+        Dim days As String = "", credits As String = ""
+        OnShown(Of frmCredits)(Sub(f)
+                                   credits = f.rtbCredits.Text
+                                   f.cmdClose.PerformClick()
+                               End Sub)
+        OnShown(Of frmAbout)(Sub(f)
+                                 days = f.lblCount.Text
+                                 f.cmdTrans.PerformClick()
+                                 f.txtName.Text = "Tester"
+                                 f.txtKey.Text = "AAAA-BBBB-CCCC-DDDD"
+                                 f.cmdRegister.PerformClick()
+                                 Assert.True(f.txtKey.Visible)
+                                 f.cmdOK.PerformClick()
+                             End Sub)
+        frm.mnuAbout.PerformClick()
+        Assert.Equal("29", days)
+        Assert.Contains("Russian", credits)
+        Assert.False(digestShowLink)
+        listXML("load")
+        Assert.Equal("Unregistered 30 Day Trial", getList(oReset.regName))
+    End Sub
+
+    <Fact>
+    Public Sub AfterTheTrialTheAboutCountdownUnlocksOK()
+        oReset.installDate = putList(Today.AddDays(-31).ToString("yyyy-MM-dd"))
+        rFlag = True
+        Dim lockedAtFirst As Boolean
+        OnShown(Of frmAbout)(Sub(f)
+                                 lockedAtFirst = Not f.cmdOK.Enabled
+                                 Dim waited As Integer = 0
+                                 Do Until f.cmdOK.Enabled OrElse waited > 10000
+                                     Application.DoEvents()
+                                     Thread.Sleep(20)
+                                     waited += 20
+                                 Loop
+                                 f.cmdOK.PerformClick()
+                             End Sub)
+        Assert.Equal(DialogResult.OK, SmartIMFManager.My.MyProject.Forms.frmAbout.ShowDialog(frm))
+        Assert.True(lockedAtFirst)
+        Assert.False(rFlag)
+    End Sub
+
+    <Fact>
+    Public Sub CheckForUpdatesStaysOffForATrial()
+        File.WriteAllText(Path.Combine(dir, "UpdateMgr.exe"), "")
+        Click(frm.mnuRefreshList)
+        Assert.False(frm.mnuCheckForUpdates.Enabled)
+    End Sub
+
+End Class
