@@ -390,7 +390,6 @@ Partial Class frmDigest
         '
         Me.TblDigestRecipientsBS.DataMember = "tblDigestRecipients"
         Me.TblDigestRecipientsBS.DataSource = Me.DsSpamDigest
-        Me.TblDigestRecipientsBS.Sort = "a_Name"
         '
         'DsSpamDigest
         '
@@ -628,7 +627,6 @@ Partial Class frmDigest
         '
         Me.TblADListBS.DataMember = "tblADList"
         Me.TblADListBS.DataSource = Me.DsSpamDigest
-        Me.TblADListBS.Sort = "u_Type DESC, u_Name, u_Email"
         '
         'dgvAddressExclusions
         '
@@ -685,7 +683,6 @@ Partial Class frmDigest
         '
         Me.TblAddressExclusionsBS.DataMember = "tblAddressExclusions"
         Me.TblAddressExclusionsBS.DataSource = Me.DsSpamDigest
-        Me.TblAddressExclusionsBS.Sort = "e_Name, e_Email"
         '
         'lstExcludedDomains
         '
@@ -705,7 +702,6 @@ Partial Class frmDigest
         '
         Me.TblDomainExclusionsBS.DataMember = "tblDomainExclusions"
         Me.TblDomainExclusionsBS.DataSource = Me.DsSpamDigest
-        Me.TblDomainExclusionsBS.Sort = "e_Name"
         '
         'Label9
         '
@@ -1248,6 +1244,11 @@ Partial Class frmDigest
         CType(Me.dgvAddressExclusions, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.TblAddressExclusionsBS, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.TblDomainExclusionsBS, System.ComponentModel.ISupportInitialize).EndInit()
+        ' Mono's BindingSource refuses a Sort before EndInit has bound its DataMember.
+        Me.TblDigestRecipientsBS.Sort = "a_Name"
+        Me.TblADListBS.Sort = "u_Type DESC, u_Name, u_Email"
+        Me.TblAddressExclusionsBS.Sort = "e_Name, e_Email"
+        Me.TblDomainExclusionsBS.Sort = "e_Name"
         Me.pgAltRecip.ResumeLayout(False)
         Me.pnlRecipients.ResumeLayout(False)
         Me.pnlRecipients.PerformLayout()
