@@ -25,7 +25,7 @@ Partial Module mdlGlobal
     Private Const trialName As String = "Unregistered 30 Day Trial"
 
     'An UpdateMgr delivered by an update while UpdateMgr ran is left under this name
-    Public Const newUpdateMgr As String = "NEW-UpdateMgr.exe"
+    Public Const newUpdateMgr As String = "UpdateMgr.exe.new"
 
     '=============================================================================
     'Restores or keeps frmMain's size, place, state and splitter
