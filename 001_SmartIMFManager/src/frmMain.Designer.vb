@@ -677,6 +677,7 @@ Partial Class frmMain
         Me.dgvSpam.GridColor = System.Drawing.SystemColors.ControlLight
         Me.dgvSpam.Location = New System.Drawing.Point(4, 0)
         Me.dgvSpam.Name = "dgvSpam"
+        Me.dgvSpam.AllowUserToDeleteRows = False
         Me.dgvSpam.ReadOnly = True
         Me.dgvSpam.RowHeadersWidth = 22
         Me.dgvSpam.RowHeadersWidthSizeMode = System.Windows.Forms.DataGridViewRowHeadersWidthSizeMode.DisableResizing

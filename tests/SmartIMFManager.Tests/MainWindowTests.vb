@@ -127,13 +127,20 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
-    Public Sub DeleteRemovesTheSelectedMessage()
+    Public Sub DeleteAndTheDeleteKeyRemoveTheSelectedMessage()
         Click(frm.mnuRefreshList)
         SelectRow(0)
         frm.tsbDeleteSelected.PerformClick()
         Assert.False(File.Exists(Path.Combine(archive, "coded.EML")))
         Assert.Equal(2, frm.dgvSpam.Rows.Count)
         Assert.Equal("2 Messages (2 shown)", frm.slabelRIGHT.Text)
+
+        ' The Delete key, through the grid's own key handling
+        SelectRow(0)
+        GetType(DataGridView).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm.dgvSpam, {New KeyEventArgs(Keys.Delete)})
+        Assert.False(File.Exists(Path.Combine(archive, "folded.EML")))
+        Assert.True(File.Exists(Path.Combine(archive, "old.EML")))
+        Assert.Equal(1, frm.dgvSpam.Rows.Count)
     End Sub
 
     <Fact>
