@@ -1244,6 +1244,11 @@ Partial Class frmDigest
         CType(Me.dgvAddressExclusions, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.TblAddressExclusionsBS, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.TblDomainExclusionsBS, System.ComponentModel.ISupportInitialize).EndInit()
+        ' Mono's BindingSource refuses a Sort before EndInit has bound its DataMember.
+        Me.TblDigestRecipientsBS.Sort = "a_Name"
+        Me.TblADListBS.Sort = "u_Type DESC, u_Name, u_Email"
+        Me.TblAddressExclusionsBS.Sort = "e_Name, e_Email"
+        Me.TblDomainExclusionsBS.Sort = "e_Name"
         Me.pgAltRecip.ResumeLayout(False)
         Me.pnlRecipients.ResumeLayout(False)
         Me.pnlRecipients.PerformLayout()
