@@ -16,6 +16,9 @@ Public Class frmWhiteList
         End If
 
         ' Fill the DataSet
+        dgvRules.AllowUserToAddRows = False
+        dgvRuleLines.AllowUserToAddRows = False
+        TblRulesBS.RaiseListChangedEvents = False
         Try
             If File.Exists(WLpath) Then
                 ' IgnoreSchema keeps the typed DataSet's schema; data that does not fit it is
@@ -44,6 +47,11 @@ Public Class frmWhiteList
                 End Try
             End If
         End Try
+
+        TblRulesBS.RaiseListChangedEvents = True
+        TblRulesBS.ResetBindings(False)
+        dgvRules.AllowUserToAddRows = True
+        dgvRuleLines.AllowUserToAddRows = True
 
         ' Errors from seeding or help formatting are shown but do not stop the form from opening.
         Try
