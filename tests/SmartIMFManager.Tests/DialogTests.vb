@@ -325,7 +325,10 @@ Public Class DialogTests
         Const keyName As String = "Software\VB and VBA Program Settings\IMFcompanion\Tolerate"
         Assert.False(frm.mnuWhitelistRulesImportIMFCompanion.Enabled)
         Try
-            Registry.CurrentUser.CreateSubKey(keyName).SetValue("c@z.test", "1")
+            ' Closed at once: Mono's registry writes a key still open when the test domain ends.
+            Using key As RegistryKey = Registry.CurrentUser.CreateSubKey(keyName)
+                key.SetValue("c@z.test", "1")
+            End Using
             Click(frm.mnuRefreshList)
             Assert.True(frm.mnuWhitelistRulesImportIMFCompanion.Enabled)
             frm.mnuWhitelistRulesImportIMFCompanion.PerformClick()
