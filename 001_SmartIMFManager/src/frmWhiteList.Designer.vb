@@ -97,8 +97,6 @@ Partial Class frmWhiteList
         '
         'TblRuleLinesBS
         '
-        Me.TblRuleLinesBS.DataMember = "FK_tblRules_tblRuleLines"
-        Me.TblRuleLinesBS.DataSource = Me.TblRulesBS
         '
         'TblRulesBS
         '
@@ -307,6 +305,9 @@ Partial Class frmWhiteList
         CType(Me.dgvRuleLines, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.TblHeaderFieldsBS, System.ComponentModel.ISupportInitialize).EndInit()
         Me.ResumeLayout(False)
+        ' Mono's BindingSource finds the relation only once the rules' BindingSource and DataSet have ended their initialisation
+        Me.TblRuleLinesBS.DataMember = "FK_tblRules_tblRuleLines"
+        Me.TblRuleLinesBS.DataSource = Me.TblRulesBS
 
     End Sub
     Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
