@@ -13,15 +13,19 @@ for p in */src/*.vbproj stubs/svcctl/*.vbproj tests/*/*.vbproj; do
     dotnet build "$p" -nologo -v q -clp:ErrorsOnly
 done
 
-runner="$HOME/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
-dlls=""
-for p in tests/*/*.vbproj; do
-    n=$(basename "$p" .vbproj)
-    dlls="$dlls $(dirname "$p")/bin/Debug/$n.dll"
-done
+runner="$HOME/.nuget/packages/xunit.runner.console/2.9.3/tools/net48"
 log=$(mktemp)
 status=0
-mono "$runner" $dlls -parallel none -noshadow 2>&1 | tee "$log" || status=$?
+# Each test assembly runs in its own process, in the runner's own application domain: Mono can crash or
+# hang unloading a test domain after its LDAP client ran. The runner then reads the test assembly's
+# settings (the directory stand-in's port) as its own .config.
+for p in tests/*/*.vbproj; do
+    n=$(basename "$p" .vbproj)
+    out="$(dirname "$p")/bin/Debug"
+    cp "$runner"/xunit.console.exe "$runner"/xunit.abstractions.dll "$runner"/xunit.runner.*.dll "$out"/
+    if [ -f "$out/$n.dll.config" ]; then cp "$out/$n.dll.config" "$out/xunit.console.exe.config"; fi
+    mono "$out/xunit.console.exe" "$out/$n.dll" -noappdomain -parallel none -noshadow 2>&1 | tee -a "$log" || status=$?
+done
 # Each assembly's summary line reads "  Name  Total: T, Errors: E, Failed: F, Skipped: S, Time: ..."
 awk '/Total: +[0-9]+, Errors: +[0-9]+, Failed: +[0-9]+, Skipped: +[0-9]+/ {
         for (i = 1; i <= NF; i++) { v = $(i + 1); gsub(",", "", v)
