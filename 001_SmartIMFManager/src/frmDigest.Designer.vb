@@ -1258,11 +1258,6 @@ Partial Class frmDigest
         Me.tlpHours.ResumeLayout(False)
         Me.tlpHours.PerformLayout()
         Me.ResumeLayout(False)
-        ' Mono's BindingSource takes a Sort only once it and its DataSet have ended their initialisation
-        Me.TblDigestRecipientsBS.Sort = "a_Name"
-        Me.TblADListBS.Sort = "u_Type DESC, u_Name, u_Email"
-        Me.TblAddressExclusionsBS.Sort = "e_Name, e_Email"
-        Me.TblDomainExclusionsBS.Sort = "e_Name"
 
     End Sub
     Friend WithEvents chkDigestEnabled As System.Windows.Forms.CheckBox
