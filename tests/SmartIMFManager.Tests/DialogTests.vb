@@ -444,10 +444,16 @@ Public Class DialogTests
     End Sub
 
     <Fact>
-    Public Sub CheckForUpdatesStaysOffForATrial()
+    Public Sub CheckForUpdatesStaysOffForATrialAndANewUpdateMgrIsSwappedIn()
         File.WriteAllText(Path.Combine(dir, "UpdateMgr.exe"), "")
         Click(frm.mnuRefreshList)
         Assert.False(frm.mnuCheckForUpdates.Enabled)
+
+        ' An UpdateMgr that an update left beside the running one takes its place at the next start
+        File.WriteAllText(Path.Combine(dir, "UpdateMgr.exe.new"), "newer")
+        replaceUpdateMgr()
+        Assert.Equal("newer", File.ReadAllText(Path.Combine(dir, "UpdateMgr.exe")))
+        Assert.False(File.Exists(Path.Combine(dir, "UpdateMgr.exe.new")))
     End Sub
 
 End Class
