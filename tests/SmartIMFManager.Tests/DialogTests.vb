@@ -198,6 +198,7 @@ Public Class DialogTests
     <Fact>
     Public Sub WhitelistEditorAddsEditsAndDeletesRulesAndLines()
         Dim fields As Integer
+        Dim lineShown As Object = Nothing
         OnShown(Of frmWhiteList)(Sub(f)
                                      ' Into the tables the grids show (Mono's grid fails on its own new row).
                                      Dim id As Object = f.DsWhitelistRules.tblRules.Rows.Add(Nothing, "Friends", True)("r_ID")
@@ -212,6 +213,7 @@ Public Class DialogTests
 
         OnShown(Of frmWhiteList)(Sub(f)
                                      fields = f.DsWhitelistRules.tblHeaderFields.Count
+                                     lineShown = f.dgvRuleLines.Rows(0).Cells(f.colSearchValue.Index).Value
                                      f.DsWhitelistRules.tblRules.Rows(0)("r_Name") = "Friends 2"
                                      f.DsWhitelistRules.tblRuleLines.Rows(1).Delete()
                                      f.OK_Button.PerformClick()
@@ -219,6 +221,8 @@ Public Class DialogTests
         frm.tsbWhitelistRules.PerformClick()
         ' The header field list is seeded once, not again on each opening.
         Assert.Equal(13, fields)
+        ' The lines grid shows the selected rule's lines, as read from the file.
+        Assert.Equal("carol@spam\.test", lineShown)
         Assert.Equal({"Friends 2"}, Rules())
         Assert.Equal({"From:|carol@spam\.test"}, Rules("tblRuleLines"))
     End Sub
