@@ -393,7 +393,7 @@ Public NotInheritable Class clsMsgExpiry
                 Dim archiveFiles() As FileInfo = archiveFull.GetFiles("*.EML", SearchOption.TopDirectoryOnly)
                 uBound = archiveFiles.GetUpperBound(0) + 1
                 For Each fileItem As FileInfo In archiveFiles
-                    If fileItem.LastWriteTime < deleteDate Then
+                    If oSettings.ExpiryEnabled AndAlso fileItem.LastWriteTime < deleteDate Then
                         File.Delete(fileItem.FullName)
                         totalItemsDel += 1
                     Else

@@ -105,6 +105,7 @@ Public NotInheritable Class clsStatusReport
                     ' Each rule ends with CRLF, so the plain joined text keeps one rule per line.
                     rules = rules & a & vbCrLf
                 Next
+                rulesHtml = rules
 
                 ' Angle brackets are escaped before the tags below are inserted. Reversing the
                 ' order would escape the inserted tags too, so they would show as text.

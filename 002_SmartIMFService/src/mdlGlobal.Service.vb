@@ -147,7 +147,9 @@ Partial Module mdlGlobal
                             End Using
                         End If
                     Case "save"
-                        Using sw As New StreamWriter(xmlPath, False)
+                        ' CR is written as a character reference: a reader turns a plain CRLF into LF,
+                        ' and the report cuts the rules' text by its CRLF.
+                        Using sw As Xml.XmlWriter = Xml.XmlWriter.Create(xmlPath, New Xml.XmlWriterSettings With {.NewLineHandling = Xml.NewLineHandling.Entitize})
                             xs.Serialize(sw, statusReport)
                         End Using
                     Case "clear"

@@ -143,6 +143,36 @@ Public Class ServiceJobTests
     End Sub
 
     <Fact>
+    Public Sub ExpiryDeletesOnlyWhatEachOptionEnables()
+        eml("old1", "a@y.org", "Old", 1, 40)
+        eml("old8", "b@y.org", "Old high", 8, 40)
+        oSettings.ExpiryEnabled = False
+        Dim ex As New clsMsgExpiry
+        ex.expireMsgs()
+        Assert.Equal({"old1.EML"}, archived())
+        eml("scl8", "c@y.org", "High", 8, 10)
+        oSettings.ExpiryEnabled = True
+        oSettings.ExpirySCLEnabled = False
+        ex.expireMsgs()
+        Assert.Equal({"scl8.EML"}, archived())
+    End Sub
+
+    <Fact>
+    Public Sub StatusReportAfterARestartShowsTheRulesInBothParts()
+        doWork.StatusReport = True
+        statusReport.reset()
+        writeRules({"Friends", "From:=friend@example.org"})
+        Dim loader As New clsRulesLoad
+        loader.loadWhitelist()
+        statusReportXML("load")
+        Dim sr As New clsStatusReport
+        sr.sendStatus()
+        Dim text As String = File.ReadAllText(Directory.GetFiles(pickup, "*.eml")(0))
+        Assert.Contains("RULE [ Friends ]" & vbCrLf & vbTab & "FIELD=[ from: ]", text)
+        Assert.Contains("<p><b>RULE</b> &nbsp; [ Friends ]", text)
+    End Sub
+
+    <Fact>
     Public Sub StatusReportMailGoesToPickupAndCountsReset()
         statusReport.reset()
         statusReport.totalReleased = 3
