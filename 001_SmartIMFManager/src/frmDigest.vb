@@ -669,7 +669,9 @@ Public Class frmDigest
     End Sub
 
     Private Sub chkEnableNonUser_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkEnableNonUser.CheckedChanged
-        Call pushChanges()
+        ' init sets the box before loadAD fills the directory list (and loadAD applies the hide
+        ' rules itself); pushing then would drop every alternate recipient.
+        If DsSpamDigest.tblADList.Count > 0 Then Call pushChanges()
     End Sub
 
     Private Sub cmdADDdomain_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdADDdomain.Click

@@ -35,4 +35,22 @@ Public Class DirectoryTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub SpamDigestKeepsItsRecipientsOnReopenWithFolderDigestsOn()
+        Using ds As New dsSpamDigest
+            ds.tblGlobal.AddtblGlobalRow("", False, False, "false", "None", False, True, True, False)
+            For Each n As String In {"Alice Archer", "Support Folder", "Gone User"}
+                ds.tblDigestRecipients.AddtblDigestRecipientsRow(n, "")
+            Next
+            ds.WriteXml(Path.Combine(dir, "SpamDigest.xml"), XmlWriteMode.WriteSchema)
+        End Using
+        Using f As New frmDigest
+            GetType(frmDigest).GetMethod("frmDigest_Load", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {f, EventArgs.Empty})
+            Assert.Equal(3, f.DsSpamDigest.tblDigestRecipients.Count)
+            ' Folder digests off: the folder goes, and so does a name the directory no longer has.
+            f.chkEnableNonUser.Checked = False
+            Assert.Equal({"Alice Archer"}, f.DsSpamDigest.tblDigestRecipients.Cast(Of dsSpamDigest.tblDigestRecipientsRow).Select(Function(r) r.a_Name).ToArray)
+        End Using
+    End Sub
+
 End Class
