@@ -1,4 +1,6 @@
 Imports System.IO
+Imports System.Reflection
+Imports System.Windows.Forms
 Imports System.Xml.Serialization
 Imports SmartIMFManager
 Imports Xunit
@@ -24,7 +26,40 @@ Public Class LicenceTests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        isRemote = False
+        SmartIMFManager.My.MyProject.Forms.frmMain = Nothing
         Directory.Delete(dir, True)
+    End Sub
+
+    ' Runs the Manager as its Main does, with this command line; notes its message boxes, answering each,
+    ' and a window still open after ten seconds.
+    Private Function runManager(ByVal cmdline As String) As List(Of String)
+        Dim msgs As New List(Of String)
+        Dim ticks As Integer = 0
+        Using pump As New Timer With {.Interval = 50}
+            AddHandler pump.Tick, Sub()
+                                      For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray
+                                          If f.GetType.Name = "MessageBoxForm" Then
+                                              msgs.Add(CStr(f.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
+                                              f.DialogResult = DialogResult.OK
+                                          End If
+                                      Next
+                                      ticks += 1
+                                      If ticks = 200 Then msgs.Add("still open") : Application.Exit()
+                                  End Sub
+            pump.Start()
+            SmartIMFManager.My.MyProject.Application.Run({cmdline})
+        End Using
+        Return msgs
+    End Function
+
+    <Fact>
+    Public Sub RemoteModeOnATrialIsRefusedAndAPathWithoutAnInstallIsNamed()
+        ' A fresh start: no install folder yet. A folder without SmartIMFManager.exe is no install.
+        appPath = String.Empty
+        Assert.Equal({"Command line path not valid"}, runManager(dir))
+        File.WriteAllText(Path.Combine(dir, "SmartIMFManager.exe"), "")
+        Assert.Equal({"The trial version cannot manage a remote install."}, runManager(dir))
     End Sub
 
     <Fact>

@@ -77,7 +77,6 @@ Public Class MainWindowTests
 
     <Fact>
     Public Sub RefreshLoadsTheArchiveNewestFirstWithDecodedHeaders()
-        Directory.CreateDirectory(Path.Combine(dir, "SmartIMF"))
         Click(frm.mnuRefreshList)
 
         Assert.Equal(3, frm.dgvSpam.Rows.Count)
@@ -89,8 +88,17 @@ Public Class MainWindowTests
         Assert.Equal("7", Cell(2, "colSCL"))
         Assert.Equal("3 Messages (3 shown)", frm.slabelRIGHT.Text)
         Assert.True(File.Exists(Path.Combine(dir, "DisplayCache.xml")))
-        ' M16: an install with a SmartIMF web folder gets paths.asp
-        Assert.Contains(archive, File.ReadAllText(Path.Combine(dir, "SmartIMF", "paths.asp")))
+    End Sub
+
+    <Fact>
+    Public Sub PathsAspIsWrittenOnlyWhenTheInstallHasASmartIMFFolder()
+        Click(frm.mnuRefreshList)
+        Assert.Empty(Directory.GetFiles(dir, "paths.asp", SearchOption.AllDirectories))
+        Directory.CreateDirectory(Path.Combine(dir, "SmartIMF"))
+        Click(frm.mnuRefreshList)
+        Dim asp As String = File.ReadAllText(Path.Combine(dir, "SmartIMF", "paths.asp"))
+        Assert.Contains("ARCpath = """ & archive & "\""", asp)
+        Assert.Contains("PUpath = """ & pickup & "\""", asp)
     End Sub
 
     <Fact>

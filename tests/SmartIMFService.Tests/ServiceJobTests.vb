@@ -188,4 +188,27 @@ Public Class ServiceJobTests
         Assert.Empty(archived())
     End Sub
 
+    <Fact>
+    Public Sub EventsAreWrittenWhenEnabledAndErrorsAlways()
+        ' Mono's local event log, read each time an EventLog is made
+        Environment.SetEnvironmentVariable("MONO_EVENTLOG_TYPE", "local:" & Path.Combine(dir, "events"))
+        writeRules({"All", "From:=@x.org"})
+        Call New clsRulesLoad().loadWhitelist()
+        eml("1", "a@x.org", "Hi", 5, 0)
+        ' A missing pickup folder fails the release: an error event.
+        Directory.Delete(pickup)
+        Dim wl As New clsWhitelist
+        wl.forceEnqueue = True
+        oSettings.WriteWhitelistEvents = True
+        wl.processEML()
+        oSettings.WriteWhitelistEvents = False
+        wl.processEML()
+        Dim entries() As String
+        Using log As New EventLog("Application")
+            entries = log.Entries.Cast(Of EventLogEntry).Select(Function(e) e.EntryType.ToString & " " & e.Message.Split(ControlChars.Cr)(0)).ToArray
+        End Using
+        Environment.SetEnvironmentVariable("MONO_EVENTLOG_TYPE", Nothing)
+        Assert.Equal({"Error Whitelist.processEML():Release Message", "Information Whitelist Process Run", "Error Whitelist.processEML():Release Message"}, entries)
+    End Sub
+
 End Class
