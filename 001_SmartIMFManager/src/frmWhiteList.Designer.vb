@@ -31,11 +31,11 @@ Partial Class frmWhiteList
         Me.TblRuleLinesBS = New System.Windows.Forms.BindingSource(Me.components)
         Me.TblRulesBS = New System.Windows.Forms.BindingSource(Me.components)
         Me.DsWhitelistRules = New SmartIMFManager.dsWhitelistRules
-        Me.dgvRules = New System.Windows.Forms.DataGridView
+        Me.dgvRules = New SmartIMFManager.WhiteListGrid
         Me.colID = New System.Windows.Forms.DataGridViewTextBoxColumn
         Me.colName = New System.Windows.Forms.DataGridViewTextBoxColumn
         Me.colEnabled = New System.Windows.Forms.DataGridViewCheckBoxColumn
-        Me.dgvRuleLines = New System.Windows.Forms.DataGridView
+        Me.dgvRuleLines = New SmartIMFManager.WhiteListGrid
         Me.colParentID = New System.Windows.Forms.DataGridViewTextBoxColumn
         Me.colField = New System.Windows.Forms.DataGridViewComboBoxColumn
         Me.TblHeaderFieldsBS = New System.Windows.Forms.BindingSource(Me.components)

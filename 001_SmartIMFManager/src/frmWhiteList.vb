@@ -85,7 +85,7 @@ Public Class frmWhiteList
     End Sub
 
     Private Sub Cancel_Button_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Cancel_Button.Click
-        ' A row a grid has begun and not ended (Mono's grid begins one on its empty last row) is
+        ' A row a grid has begun and not ended (one is begun when the user begins to edit a new row) is
         ' dropped first: RejectChanges cannot re-enable the constraints over a rule without a name.
         TblRuleLinesBS.CancelEdit()
         TblRulesBS.CancelEdit()
@@ -135,6 +135,16 @@ Public Class frmWhiteList
 
     Private Sub TblRuleLinesBS_AddingNew(ByVal sender As Object, ByVal e As System.ComponentModel.AddingNewEventArgs) Handles TblRuleLinesBS.AddingNew
         DsWhitelistRules.tblRuleLines.l_EnabledColumn.DefaultValue = True
+    End Sub
+
+    ' Mono's lines grid is told of another rule's lines before their list position follows, and fails on the
+    ' old position: it is unbound while the lines change and bound again once they are in place.
+    Private Sub TblRulesBS_CurrentChanged(ByVal sender As Object, ByVal e As EventArgs) Handles TblRulesBS.CurrentChanged
+        dgvRuleLines.DataSource = Nothing
+    End Sub
+
+    Private Sub TblRuleLinesBS_ListChanged(ByVal sender As Object, ByVal e As System.ComponentModel.ListChangedEventArgs) Handles TblRuleLinesBS.ListChanged
+        If e.ListChangedType = System.ComponentModel.ListChangedType.Reset Then dgvRuleLines.DataSource = TblRuleLinesBS
     End Sub
 
 #End Region
@@ -202,6 +212,8 @@ Public Class frmWhiteList
             cb = TryCast(e.Control, ComboBox)
             If Not cb Is Nothing Then
                 cb.DropDownStyle = ComboBoxStyle.DropDown
+                ' Mono's combo cell shows the first header field of its list, not the cell's own.
+                cb.Text = CStr(dgvRuleLines.CurrentCell.FormattedValue)
             End If
         End If
     End Sub
@@ -343,4 +355,45 @@ Public Class frmWhiteList
 #End Region
 
   
+End Class
+
+''' <summary>
+''' The editor's grids. Mono's DataGridView begins a row in its list as soon as its current cell reaches the
+''' new row, and on moving on cancels it, or ends the edit by beginning yet another: a rule or line typed
+''' there was lost or written into another row. Here the row is begun when the user begins to edit the new
+''' row, and added to the table when that edit ends.
+''' </summary>
+Friend Class WhiteListGrid
+    Inherits DataGridView
+
+    ' Called by Mono's grid whenever its current cell reaches the new row: no row is begun yet. Reaching it,
+    ' the grid may have moved its list, and its current cell, to the list's last row.
+    Protected Overrides Sub OnUserAddedRow(ByVal e As DataGridViewRowEventArgs)
+        If CurrentCell IsNot Nothing AndAlso CurrentCell.RowIndex <> NewRowIndex Then CurrentCell = Rows(NewRowIndex).Cells(CurrentCell.ColumnIndex)
+    End Sub
+
+    ' The user begins to edit the new row: the row is begun, in the column the user is in.
+    Public Overrides Function BeginEdit(ByVal selectAll As Boolean) As Boolean
+        If CurrentRow IsNot Nothing AndAlso CurrentRow.DataBoundItem Is Nothing Then
+            Dim col As Integer = CurrentCell.ColumnIndex
+            MyBase.OnUserAddedRow(New DataGridViewRowEventArgs(CurrentRow))
+            CurrentCell = Rows(NewRowIndex).Cells(col)
+        End If
+        Return MyBase.BeginEdit(selectAll)
+    End Function
+
+    ' The begun row is added to the table when its edit ends; the list's notice of it is held back, as
+    ' Mono's grid would show it as one more row.
+    Protected Overrides Sub OnCellEndEdit(ByVal e As DataGridViewCellEventArgs)
+        MyBase.OnCellEndEdit(e)
+        If e.RowIndex = NewRowIndex Then
+            Dim bs As BindingSource = CType(DataSource, BindingSource)
+            bs.RaiseListChangedEvents = False
+            Try
+                bs.EndEdit()
+            Finally
+                bs.RaiseListChangedEvents = True
+            End Try
+        End If
+    End Sub
 End Class

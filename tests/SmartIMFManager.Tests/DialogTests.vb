@@ -117,6 +117,15 @@ Public Class DialogTests
         End Using
     End Sub
 
+    ' Types into a grid's cell as the user does: the click ends the open edit and moves to the cell (row -1:
+    ' the new row), and the keys begin an edit and replace what the cell's editor has selected.
+    Private Shared Sub TypeInto(ByVal grid As DataGridView, ByVal row As Integer, ByVal column As DataGridViewColumn, ByVal text As String)
+        grid.EndEdit()
+        grid.CurrentCell = grid.Rows(If(row < 0, grid.NewRowIndex, row)).Cells(column.Index)
+        grid.BeginEdit(True)
+        CObj(grid.EditingControl).SelectedText = text
+    End Sub
+
     Private Function Settings() As String
         Return File.ReadAllText(Path.Combine(dir, settingsXML))
     End Function
@@ -197,25 +206,35 @@ Public Class DialogTests
 
     <Fact>
     Public Sub WhitelistEditorAddsEditsAndDeletesRulesAndLines()
+        Using ds As New dsWhitelistRules
+            ds.tblRuleLines.Rows.Add(Nothing, ds.tblRules.Rows.Add(Nothing, "Alice", True)("r_ID"), "From:", "alice@", True)
+            ds.tblRules.Rows.Add(Nothing, "Bob", True)
+            ds.WriteXml(Path.Combine(dir, "WhitelistRules.xml"), XmlWriteMode.WriteSchema)
+        End Using
         Dim fields As Integer
         Dim lineShown As Object = Nothing
         OnShown(Of frmWhiteList)(Sub(f)
-                                     ' Into the tables the grids show (Mono's grid fails on its own new row).
-                                     Dim id As Object = f.DsWhitelistRules.tblRules.Rows.Add(Nothing, "Friends", True)("r_ID")
-                                     For Each v As String In {"carol@spam\.test", "alice@"}
-                                         f.DsWhitelistRules.tblRuleLines.Rows.Add(Nothing, id, "From:", v, True)
-                                     Next
+                                     ' Typed into the grids' new rows; Enter on the last row ends the edit.
+                                     TypeInto(f.dgvRules, -1, f.colName, "Friends")
+                                     f.dgvRules.EndEdit()
+                                     TypeInto(f.dgvRuleLines, -1, f.colSearchValue, "carol@spam\.test")
+                                     TypeInto(f.dgvRuleLines, 0, f.colField, "From:")
+                                     TypeInto(f.dgvRuleLines, -1, f.colField, "Subject:")
+                                     TypeInto(f.dgvRuleLines, 1, f.colSearchValue, "invoice")
+                                     f.dgvRuleLines.EndEdit()
                                      f.OK_Button.PerformClick()
                                  End Sub)
         frm.mnuWhitelistRules.PerformClick()
-        Assert.Equal({"From:|carol@spam\.test", "From:|alice@"}, Rules("tblRuleLines"))
+        Assert.Equal({"Alice", "Bob", "Friends"}, Rules())
+        Assert.Equal({"From:|alice@", "From:|carol@spam\.test", "Subject:|invoice"}, Rules("tblRuleLines"))
         Assert.True(File.Exists(Path.Combine(dir, "BACKUP-WhitelistRules.xml")))
 
         OnShown(Of frmWhiteList)(Sub(f)
                                      fields = f.DsWhitelistRules.tblHeaderFields.Count
+                                     f.TblRulesBS.Position = 2
                                      lineShown = f.dgvRuleLines.Rows(0).Cells(f.colSearchValue.Index).Value
-                                     f.DsWhitelistRules.tblRules.Rows(0)("r_Name") = "Friends 2"
-                                     f.DsWhitelistRules.tblRuleLines.Rows(1).Delete()
+                                     f.DsWhitelistRules.tblRules.Rows(2)("r_Name") = "Friends 2"
+                                     f.DsWhitelistRules.tblRuleLines.Rows(2).Delete()
                                      f.OK_Button.PerformClick()
                                  End Sub)
         frm.tsbWhitelistRules.PerformClick()
@@ -223,8 +242,8 @@ Public Class DialogTests
         Assert.Equal(13, fields)
         ' The lines grid shows the selected rule's lines, as read from the file.
         Assert.Equal("carol@spam\.test", lineShown)
-        Assert.Equal({"Friends 2"}, Rules())
-        Assert.Equal({"From:|carol@spam\.test"}, Rules("tblRuleLines"))
+        Assert.Equal({"Alice", "Bob", "Friends 2"}, Rules())
+        Assert.Equal({"From:|alice@", "From:|carol@spam\.test"}, Rules("tblRuleLines"))
     End Sub
 
     <Fact>
