@@ -50,10 +50,6 @@ Public Class frmWhiteList
 
         TblRulesBS.RaiseListChangedEvents = True
         TblRulesBS.ResetBindings(False)
-        ' Mono's grid maps its columns to the list's properties only when bound, and the lines' list has
-        ' its columns only once a rule is current: bound again, the lines grid shows their values.
-        dgvRuleLines.DataSource = Nothing
-        dgvRuleLines.DataSource = TblRuleLinesBS
         dgvRules.AllowUserToAddRows = True
         dgvRuleLines.AllowUserToAddRows = True
 
