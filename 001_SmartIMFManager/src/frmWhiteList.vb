@@ -378,18 +378,42 @@ Friend Class WhiteListGrid
         Return MyBase.BeginEdit(selectAll)
     End Function
 
-    ' The begun row is added to the table when its edit ends; the list's notice of it is held back, as
-    ' Mono's grid would show it as one more row.
+    ' An edit is ended into the table at once, so the begun row is added; the list's notice of it is held back,
+    ' as Mono's grid would show it as one more row.
     Protected Overrides Sub OnCellEndEdit(ByVal e As DataGridViewCellEventArgs)
         MyBase.OnCellEndEdit(e)
-        If e.RowIndex = NewRowIndex Then
-            Dim bs As BindingSource = CType(DataSource, BindingSource)
-            bs.RaiseListChangedEvents = False
-            Try
-                bs.EndEdit()
-            Finally
-                bs.RaiseListChangedEvents = True
-            End Try
-        End If
+        EndRowEdit(e.ColumnIndex, e.RowIndex)
     End Sub
+
+    ' A row the table refused is left only once the table takes it, as on Windows; Mono's grid would throw out
+    ' of the click or key that leaves it.
+    Protected Overrides Function SetCurrentCellAddressCore(ByVal columnIndex As Integer, ByVal rowIndex As Integer, ByVal setAnchorCellAddress As Boolean, ByVal validateCurrentCell As Boolean, ByVal throughMouseClick As Boolean) As Boolean
+        If CurrentCell IsNot Nothing AndAlso rowIndex <> CurrentCell.RowIndex Then
+            If IsCurrentCellInEditMode AndAlso Not EndEdit() Then Return False
+            If refused AndAlso Not EndRowEdit(CurrentCell.ColumnIndex, CurrentCell.RowIndex) Then Return False
+        End If
+        Return MyBase.SetCurrentCellAddressCore(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCell, throughMouseClick)
+    End Function
+
+    ' A row the table refuses (a rule name that is empty or already there) stays as typed and is handed to
+    ' DataError, as the grid hands a failed commit; a row it takes is handed to RowValidated, which clears the
+    ' row's error and which Mono's grid never raises.
+    Private refused As Boolean
+
+    Private Function EndRowEdit(ByVal columnIndex As Integer, ByVal rowIndex As Integer) As Boolean
+        Dim bs As BindingSource = TryCast(DataSource, BindingSource)
+        If bs Is Nothing Then Return True
+        bs.RaiseListChangedEvents = False
+        Try
+            bs.EndEdit()
+            refused = False
+        Catch ex As Exception
+            refused = True
+            OnDataError(False, New DataGridViewDataErrorEventArgs(ex, columnIndex, rowIndex, DataGridViewDataErrorContexts.Commit))
+        Finally
+            bs.RaiseListChangedEvents = True
+        End Try
+        If Not refused Then OnRowValidated(New DataGridViewCellEventArgs(columnIndex, rowIndex))
+        Return Not refused
+    End Function
 End Class

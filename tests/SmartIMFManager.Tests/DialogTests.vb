@@ -247,6 +247,28 @@ Public Class DialogTests
     End Sub
 
     <Fact>
+    Public Sub WhitelistEditorRefusesADuplicateRuleNameUntilItIsMended()
+        WriteRules("WhitelistRules.xml", "Alice")
+        Dim shown As String = Nothing
+        Dim rowLeft As Boolean = True
+        OnShown(Of frmWhiteList)(Sub(f)
+                                     TypeInto(f.dgvRules, -1, f.colName, "Alice")
+                                     f.dgvRules.EndEdit()
+                                     shown = f.dgvRules.CurrentRow.ErrorText
+                                     ' The refused row is not left; its name is mended there.
+                                     f.dgvRules.CurrentCell = f.dgvRules.Rows(0).Cells(f.colName.Index)
+                                     rowLeft = f.dgvRules.CurrentRow.Index = 0
+                                     TypeInto(f.dgvRules, 1, f.colName, "Bob")
+                                     f.dgvRules.EndEdit()
+                                     f.OK_Button.PerformClick()
+                                 End Sub)
+        frm.mnuWhitelistRules.PerformClick()
+        Assert.Equal(getString("0165"), shown)
+        Assert.False(rowLeft)
+        Assert.Equal({"Alice", "Bob"}, Rules())
+    End Sub
+
+    <Fact>
     Public Sub AddToWhitelistRefusesARuleWithoutAName()
         frm.dgvSpam.CurrentCell = frm.dgvSpam.Rows(1).Cells(1)
         OnShown(Of frmWhitelistAdd)(Sub(f)
