@@ -395,7 +395,7 @@ Friend Class WhiteListGrid
         Return MyBase.SetCurrentCellAddressCore(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCell, throughMouseClick)
     End Function
 
-    ' A row the table refuses (a rule name that is empty or already there) stays as typed and is handed to
+    ' A row the table refuses (a rule with no name, or a name already there) stays as typed and is handed to
     ' DataError, as the grid hands a failed commit; a row it takes is handed to RowValidated, which clears the
     ' row's error and which Mono's grid never raises.
     Private refused As Boolean
