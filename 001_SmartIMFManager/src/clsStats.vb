@@ -33,9 +33,7 @@ Public NotInheritable Class clsStats
     ''' </summary>
     Public Sub reset()
         statDate = Now
-        ' Month and day are not zero-padded, so month 1 day 12 and month 11 day 2 both end in
-        ' "112.xml".
-        fileName = "SmartIMF Report " & statDate.Year & statDate.Month & statDate.Day & ".xml"
+        fileName = "SmartIMF Report " & statDate.Year & statDate.Month.ToString("00") & statDate.Day.ToString("00") & ".xml"
         totalScanned = 0
         totalArrived = 0
         totalReleased = 0

@@ -442,6 +442,8 @@ Public Class DialogTests
         frm.mnuStatusCheck.PerformClick()
         Assert.Contains("Messages released: 4", text)
         Assert.Contains("Released new.EML", text)
+        ' Month and day are zero-padded, so no two dates of a year share a file.
+        Assert.Equal("SmartIMF Report " & stats.statDate.ToString("yyyyMMdd") & ".xml", stats.fileName)
     End Sub
 
     <Fact>
