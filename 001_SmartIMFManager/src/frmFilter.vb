@@ -101,11 +101,13 @@ Public Class frmFilter
                     cboUsers.Text = FilterValue
                 Case "ADAddress"
                     ' A saved directory-only filter falls back to showing everything when that
-                    ' option is turned off in settings.
+                    ' option is turned off in settings. Show all is checked already, so no change
+                    ' event clears the field.
                     If oSettings.ADFilterEnabled Then
                         rbShowAllAD.Checked = True
                     Else
                         rbShowAll.Checked = True
+                        FilterField = ""
                     End If
                 Case "HeaderFROM"
                     rbFilterFROM.Checked = True

@@ -205,6 +205,17 @@ Public Class DialogTests
     End Sub
 
     <Fact>
+    Public Sub FilterShowAllReplacesADirectoryOnlyFilterWhileThatOptionIsOff()
+        oSettings.LastViewFilter = "ADAddress=1"
+        Click(frm.mnuRefreshList)
+        frm.mnuApplyLastFilter.PerformClick()
+        OnShown(Of frmFilter)(Sub(f) f.OK_Button.PerformClick())
+        frm.mnuFilter.PerformClick()
+        Assert.Equal(2, frm.dgvSpam.Rows.Count)
+        Assert.Contains("<LastViewFilter />", Settings())
+    End Sub
+
+    <Fact>
     Public Sub WhitelistEditorAddsEditsAndDeletesRulesAndLines()
         Using ds As New dsWhitelistRules
             ds.tblRuleLines.Rows.Add(Nothing, ds.tblRules.Rows.Add(Nothing, "Alice", True)("r_ID"), "From:", "alice@", True)
