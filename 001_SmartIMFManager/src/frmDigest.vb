@@ -47,8 +47,8 @@ Public Class frmDigest
                 DsSpamDigest.WriteXml(digestPath, XmlWriteMode.WriteSchema)
             End If
         Catch ex As Exception
-            ' Yes restores from BACKUP-SpamDigest.xml. No sets the backup and the current file
-            ' aside as BAD and starts from an empty digest.
+            ' Yes restores from BACKUP-SpamDigest.xml. No sets the current file aside as BAD and
+            ' the backup as BAD-BACKUP, and starts from an empty digest.
             If MsgBox(getString("0195"), MsgBoxStyle.Critical Or MsgBoxStyle.Question Or MsgBoxStyle.YesNo, getString("0192")) = MsgBoxResult.Yes Then
                 Try 'get from backup if there
                     If File.Exists(appPath & "BACKUP-SpamDigest.xml") Then DsSpamDigest.ReadXml(appPath & "BACKUP-SpamDigest.xml", XmlReadMode.IgnoreSchema)
@@ -64,8 +64,8 @@ Public Class frmDigest
                 Catch ex2 As Exception 'backup is broke too, reinitialize digest
                     Try
                         MsgBox(getString("0225"))
-                        If File.Exists(appPath & "BAD-SpamDigest.xml") Then File.Delete(appPath & "BAD-SpamDigest.xml")
-                        If File.Exists(appPath & "BACKUP-SpamDigest.xml") Then My.Computer.FileSystem.RenameFile(appPath & "BACKUP-SpamDigest.xml", "BAD-SpamDigest.xml")
+                        If File.Exists(digestPath) AndAlso File.Exists(appPath & "BAD-SpamDigest.xml") Then File.Delete(appPath & "BAD-SpamDigest.xml")
+                        If File.Exists(appPath & "BACKUP-SpamDigest.xml") Then My.Computer.FileSystem.MoveFile(appPath & "BACKUP-SpamDigest.xml", appPath & "BAD-BACKUP-SpamDigest.xml", True)
                         If File.Exists(digestPath) Then My.Computer.FileSystem.RenameFile(digestPath, "BAD-SpamDigest.xml")
                         DsSpamDigest.WriteXml(digestPath, XmlWriteMode.WriteSchema)
                     Catch ex3 As Exception
@@ -77,7 +77,7 @@ Public Class frmDigest
                 ' empty digest is written in their place.
                 Try 'rename unused backup and reinitialize digest
                     If File.Exists(appPath & "BAD-SpamDigest.xml") Then File.Delete(appPath & "BAD-SpamDigest.xml")
-                    If File.Exists(appPath & "BACKUP-SpamDigest.xml") Then My.Computer.FileSystem.RenameFile(appPath & "BACKUP-SpamDigest.xml", "BAD-SpamDigest.xml")
+                    If File.Exists(appPath & "BACKUP-SpamDigest.xml") Then My.Computer.FileSystem.MoveFile(appPath & "BACKUP-SpamDigest.xml", appPath & "BAD-BACKUP-SpamDigest.xml", True)
                     If File.Exists(digestPath) Then My.Computer.FileSystem.RenameFile(digestPath, "BAD-SpamDigest.xml")
                     DsSpamDigest.WriteXml(digestPath, XmlWriteMode.WriteSchema)
                 Catch ex2 As Exception

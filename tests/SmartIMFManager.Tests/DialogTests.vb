@@ -436,6 +436,24 @@ Public Class DialogTests
     End Sub
 
     <Fact>
+    Public Sub AnUnreadableSpamDigestIsStartedAnewWhenItsBackupIsDeclined()
+        Using ds As New dsSpamDigest
+            ds.tblGlobal.Rows.Add("saved@corp.local", False, False, "false", "None", False, True, False, False)
+            ds.WriteXml(Path.Combine(dir, "BACKUP-SpamDigest.xml"), XmlWriteMode.WriteSchema)
+        End Using
+        File.WriteAllText(Path.Combine(dir, "SpamDigest.xml"), "not xml")
+        answers.Enqueue(DialogResult.No)
+        OnShown(Of frmDigest)(Sub(f) f.Cancel_Button.PerformClick())
+        frm.mnuSpamDigest.PerformClick()
+        Using ds As New dsSpamDigest
+            ds.ReadXml(Path.Combine(dir, "SpamDigest.xml"), XmlReadMode.IgnoreSchema)
+            Assert.Equal(0, ds.tblGlobal.Count)
+        End Using
+        Assert.Equal("not xml", File.ReadAllText(Path.Combine(dir, "BAD-SpamDigest.xml")))
+        Assert.Contains("saved@corp.local", File.ReadAllText(Path.Combine(dir, "BAD-BACKUP-SpamDigest.xml")))
+    End Sub
+
+    <Fact>
     Public Sub StatusCheckShowsTheDayStatistics()
         Dim stats As New clsStats
         stats.reset()
