@@ -122,6 +122,9 @@ Public Class frmADsearch
                     Search.PropertyNamesOnly = True
                     ' Mono's DirectorySearcher has no Sort (it throws NotImplementedException), so the
                     ' results come in the directory's order; Mono's filter parser takes no blanks between terms.
+                    ' A non-zero PageSize turns on a paged search, so directories with more objects
+                    ' than one server page still return every match.
+                    Search.PageSize = 500
                     Dim proxyArray() As String
                     Dim proxyDom As New List(Of String)
                     Using userLIst As System.DirectoryServices.SearchResultCollection = Search.FindAll()

@@ -36,6 +36,9 @@ Public Class frmFilter
 
                     ' Mono's DirectorySearcher has no Sort (it throws NotImplementedException), so the
                     ' results come in the directory's order; Mono's filter parser takes no blanks between terms.
+                    ' A non-zero PageSize turns on a paged search, so directories with more objects
+                    ' than one server page still return every match.
+                    search.PageSize = 500
 
                     Using mySearchResultColl As DirectoryServices.SearchResultCollection = search.FindAll()
                         ' update list of DL's
