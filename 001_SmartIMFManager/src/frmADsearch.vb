@@ -25,6 +25,7 @@ Public Class frmADsearch
         cboSelect.Text = "Users"
         loadDGV()
         TblADListBS.Filter = "u_Type = 'U'"
+        formatDGV()
         Me.Cursor = Cursors.Default
     End Sub
 
@@ -62,9 +63,8 @@ Public Class frmADsearch
             For Each row As dsSpamDigest.tblADListRow In DsSpamDigest.tblADList
                 If Not _selectedList.Contains(row.u_Email.ToLower()) Then
                     If row.u_Type = typeSearch Then
-                        ' Matches any address containing the chosen text, so a domain also matches
-                        ' its subdomains.
-                        If row.u_Email.ToLower.Contains(cboDeSelect.Text.ToLower()) Then
+                        ' Matches the addresses in the chosen domain and in its subdomains.
+                        If row.u_Email.ToLower.EndsWith("@" & cboDeSelect.Text.ToLower()) OrElse row.u_Email.ToLower.EndsWith("." & cboDeSelect.Text.ToLower()) Then
                             row.u_Enabled = False
                             row.EndEdit()
                         End If

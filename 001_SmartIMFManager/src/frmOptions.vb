@@ -8,8 +8,8 @@ Public Class frmOptions
 
         ' The combo shows names like "German (de-DE)", and getCultString turns that into "de-DE".
         ' The culture is stored before the checks so that a language change counts as both a
-        ' refresh and a restart.
-        If oSettings.DisplayCulture <> getCultString(Me.cboCulture.Text) Then
+        ' refresh and a restart. An empty combo (no language files) leaves the stored culture.
+        If Me.cboCulture.Text.Length > 0 AndAlso oSettings.DisplayCulture <> getCultString(Me.cboCulture.Text) Then
             oSettings.DisplayCulture = getCultString(Me.cboCulture.Text)
             disCulture = getCultString(Me.cboCulture.Text)
         End If
