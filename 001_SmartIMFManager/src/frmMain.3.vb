@@ -428,7 +428,7 @@ miss:
             ' rows and hits at 3 and 7, LastRow goes from 10 to 3 and the view stays on row 3.
             Dim LastRow As Integer = dgvSpam.Rows.Count
             For Each row As DataGridViewRow In dgvSpam.Rows
-                Dim searchFound As String = row.Cells(ColNum).Value.ToString.ToLower
+                Dim searchFound As String = Convert.ToString(row.Cells(ColNum).Value).ToLower
                 If searchFound.Contains(SearchValue.ToLower) Then
                     'Highlight the hit and increment results counter
                     row.Selected = True

@@ -100,9 +100,9 @@ Partial Public Class frmMain
                                 Loop
                                 fieldTOlines = fieldTOlines + 1
                             ElseIf currentLine.StartsWith("X-SCL:", StringComparison.CurrentCultureIgnoreCase) AndAlso currentLine.Length > 7 Then
+                                'special: this is a valid line, but not a "field"; X-SCL occurs 10-15 times, so only its first line counts
+                                If fileContent.fieldSCL = "" Then fieldTOlines = fieldTOlines + 1
                                 fileContent.fieldSCL = Trim(currentLine.Substring(7))
-                                'special: this is a valid line, but not a "field", the value is also set once even though X-SCL occurs 10-15 times
-                                fieldTOlines = fieldTOlines + 1
                             End If
                             lines += 1
                         End If

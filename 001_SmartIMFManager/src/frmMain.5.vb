@@ -455,6 +455,8 @@ Partial Public Class frmMain
                                 ' The backup is loaded into wlXML, so imported senders are added
                                 ' to its rules. The unreadable file is kept as
                                 ' BAD-WhitelistRules.xml.
+                                wlXML.Clear()
+                                wlXML.EnforceConstraints = True
                                 wlXML.ReadXml(appPath & "BACKUP-WhitelistRules.xml", XmlReadMode.IgnoreSchema)
                             End If
                             If File.Exists(appPath & "BAD-WhitelistRules.xml") Then

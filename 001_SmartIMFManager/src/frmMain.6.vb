@@ -101,6 +101,8 @@ Partial Public Class frmMain
                                     ' collide with it. The unreadable file is then renamed, and
                                     ' the backup is copied over it.
                                     If File.Exists(appPath & "BACKUP-WhitelistRules.xml") Then
+                                        rulesDS.Clear()
+                                        rulesDS.EnforceConstraints = True
                                         rulesDS.ReadXml(appPath & "BACKUP-WhitelistRules.xml", XmlReadMode.IgnoreSchema)
                                     End If
                                     If File.Exists(appPath & "BAD-WhitelistRules.xml") Then

@@ -35,7 +35,11 @@ Public Class frmWhiteList
                 ' Order matters: load the backup, clear any old BAD copy so the rename cannot
                 ' collide, move the current file aside, then copy the backup into its place.
                 Try
-                    If File.Exists(appPath & "BACKUP-WhitelistRules.xml") Then DsWhitelistRules.ReadXml(appPath & "BACKUP-WhitelistRules.xml", XmlReadMode.IgnoreSchema)
+                    If File.Exists(appPath & "BACKUP-WhitelistRules.xml") Then
+                        DsWhitelistRules.Clear()
+                        DsWhitelistRules.EnforceConstraints = True
+                        DsWhitelistRules.ReadXml(appPath & "BACKUP-WhitelistRules.xml", XmlReadMode.IgnoreSchema)
+                    End If
                     If File.Exists(appPath & "BAD-WhitelistRules.xml") Then File.Delete(appPath & "BAD-WhitelistRules.xml")
                     ' RenameFile takes a bare name, so the BAD copy stays in the same folder as
                     ' the rules file.

@@ -40,13 +40,15 @@ Public Class frmWhitelistAdd
             If MsgBox(getString("0243"), MsgBoxStyle.Exclamation + MsgBoxStyle.YesNo, getString("0239")) = MsgBoxResult.Yes Then
                 Try
                     If System.IO.File.Exists(appPath & "BACKUP-WhitelistRules.xml") Then
+                        DsWhitelistRules.Clear()
+                        DsWhitelistRules.EnforceConstraints = True
                         DsWhitelistRules.ReadXml(appPath & "BACKUP-WhitelistRules.xml", XmlReadMode.IgnoreSchema)
                     End If
                     ' The unreadable file is renamed before the backup is copied, so it is kept
                     ' rather than overwritten.
                     My.Computer.FileSystem.RenameFile(WLpath, "BAD-WhitelistRules.xml")
 
-                    If System.IO.File.Exists(appPath & "BACKUP-WhitelistRules.xml") Then System.IO.File.Copy(appPath & "BACKUP-WhitelistRules.xml", "WhitelistRules.xml", True)
+                    If System.IO.File.Exists(appPath & "BACKUP-WhitelistRules.xml") Then System.IO.File.Copy(appPath & "BACKUP-WhitelistRules.xml", WLpath, True)
                     MsgBox("BACKUP-WhitelistRules.xml " & getString("0023") & " BAD-WhitelistRules.xml")
                 Catch
                     MsgBox(getString("0226"))
@@ -424,7 +426,7 @@ Public Class frmWhitelistAdd
 
                 ' The backup holds the file as it was before this rule. If the copy throws, the
                 ' new rows stay unaccepted and Cancel can reject them.
-                System.IO.File.Copy(WLpath, "BACKUP-WhitelistRules.xml", True)
+                System.IO.File.Copy(WLpath, appPath & "BACKUP-WhitelistRules.xml", True)
 
                 ' Accepting before writing marks the new rows Unchanged, so a later RejectChanges
                 ' cannot remove the saved rule.

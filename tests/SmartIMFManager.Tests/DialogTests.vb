@@ -110,9 +110,11 @@ Public Class DialogTests
         End Using
     End Function
 
-    Private Sub WriteRules(ByVal file As String, ByVal name As String)
+    Private Sub WriteRules(ByVal file As String, ParamArray names() As String)
         Using ds As New dsWhitelistRules
-            ds.tblRules.Rows.Add(Nothing, name, True)
+            For Each name As String In names
+                ds.tblRules.Rows.Add(Nothing, name, True)
+            Next
             ds.WriteXml(Path.Combine(dir, file), XmlWriteMode.WriteSchema)
         End Using
     End Sub
@@ -311,6 +313,23 @@ Public Class DialogTests
     End Sub
 
     <Fact>
+    Public Sub ARulesFileBrokenPartwayIsRestoredFromItsBackupAlone()
+        WriteRules("BACKUP-WhitelistRules.xml", "Saved", "Other")
+        ' The file breaks off in its second rule, after the first is read.
+        Dim saved As String = File.ReadAllText(Path.Combine(dir, "BACKUP-WhitelistRules.xml"))
+        File.WriteAllText(Path.Combine(dir, "WhitelistRules.xml"), saved.Remove(saved.IndexOf("<r_Name>Other")))
+        Dim shown As String() = Nothing
+        answers.Enqueue(DialogResult.Yes)
+        OnShown(Of frmWhiteList)(Sub(f)
+                                     shown = (From r As DataRow In f.DsWhitelistRules.tblRules.Rows Select CStr(r("r_Name"))).ToArray
+                                     f.Cancel_Button.PerformClick()
+                                 End Sub)
+        frm.mnuWhitelistRules.PerformClick()
+        Assert.Equal({"Saved", "Other"}, shown)
+        Assert.Equal({"Saved", "Other"}, Rules())
+    End Sub
+
+    <Fact>
     Public Sub AddToWhitelistSavesTheCheckedLinesAndOpensTheEditor()
         Dim values As New List(Of String)
         Dim editorRules As New List(Of String)
@@ -331,6 +350,25 @@ Public Class DialogTests
         Assert.Equal({"Alice"}, editorRules)
         Assert.Equal({"From:|Alice <alice@example.org>", "Subject:|Cheap watches"}, Rules("tblRuleLines"))
         Assert.True(File.Exists(Path.Combine(dir, "BACKUP-WhitelistRules.xml")))
+    End Sub
+
+    <Fact>
+    Public Sub AddToWhitelistRestoresAndBacksUpInTheInstallFolder()
+        WriteRules("BACKUP-WhitelistRules.xml", "Saved")
+        File.WriteAllText(Path.Combine(dir, "WhitelistRules.xml"), "not xml")
+        ' The current folder is not the install folder.
+        Directory.SetCurrentDirectory(pickup)
+        frm.dgvSpam.CurrentCell = frm.dgvSpam.Rows(1).Cells(1)
+        answers.Enqueue(DialogResult.Yes)
+        OnShown(Of frmWhitelistAdd)(Sub(f)
+                                        f.txtRuleName.Text = "Alice"
+                                        f.OK_Button.PerformClick()
+                                        ' A save that failed leaves the dialog open.
+                                        If f.Visible Then f.Cancel_Button.PerformClick()
+                                    End Sub)
+        frm.mnxWhitelist.PerformClick()
+        Assert.Equal({"Saved", "Alice"}, Rules())
+        Assert.Empty(Directory.GetFiles(pickup))
     End Sub
 
     <Fact>

@@ -91,6 +91,14 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
+    Public Sub HeadersAfterSeveralSclLinesAreRead()
+        File.WriteAllText(Path.Combine(archive, "scl.EML"), String.Concat(Enumerable.Repeat("X-SCL: 8" & vbCrLf, 5)) & "From: gina@spam.test" & vbCrLf & "To: hal@corp.local" & vbCrLf & "Subject: Late headers" & vbCrLf & vbCrLf & "Body." & vbCrLf)
+        File.SetLastWriteTime(Path.Combine(archive, "scl.EML"), Now.AddMinutes(1))
+        Click(frm.mnuRefreshList)
+        Assert.Equal({"hal@corp.local", "gina@spam.test", "Late headers", "8"}, {Cell(0, "colHeaderTO"), Cell(0, "colHeaderFROM"), Cell(0, "colHeaderSUBJECT"), Cell(0, "colSCL")})
+    End Sub
+
+    <Fact>
     Public Sub PathsAspIsWrittenOnlyWhenTheInstallHasASmartIMFFolder()
         Click(frm.mnuRefreshList)
         Assert.Empty(Directory.GetFiles(dir, "paths.asp", SearchOption.AllDirectories))
