@@ -46,11 +46,13 @@ Partial Public Class frmMain
                         badPath = True
                         MsgBox("Command line path not valid", MsgBoxStyle.Critical)
                         Application.Exit()
+                        Exit Sub
                     End If
                 Else
                     badPath = True
                     MsgBox("Command line path not valid", MsgBoxStyle.Critical)
                     Application.Exit()
+                    Exit Sub
                 End If
             Else
                 appPath = My.Application.Info.DirectoryPath & "\"

@@ -71,7 +71,7 @@ Partial Public Class frmMain
                                 ' Lines that start with whitespace or "=?" continue the header.
                                 ' They are appended as they are, leading whitespace included, and
                                 ' cleaned up below.
-                                Do While currentLine.Length > 0 AndAlso (Char.IsWhiteSpace(currentLine, 0) OrElse currentLine.StartsWith("=?"))
+                                Do While Not currentLine Is Nothing AndAlso currentLine.Length > 0 AndAlso (Char.IsWhiteSpace(currentLine, 0) OrElse currentLine.StartsWith("=?"))
                                     fileContent.fieldTO = fileContent.fieldTO & currentLine
                                     currentLine = sr.ReadLine
                                     lines += 1
@@ -82,7 +82,7 @@ Partial Public Class frmMain
                                 currentLine = sr.ReadLine
                                 lines += 1
                                 backtrace = True
-                                Do While currentLine.Length > 0 AndAlso (Char.IsWhiteSpace(currentLine, 0) OrElse currentLine.StartsWith("=?"))
+                                Do While Not currentLine Is Nothing AndAlso currentLine.Length > 0 AndAlso (Char.IsWhiteSpace(currentLine, 0) OrElse currentLine.StartsWith("=?"))
                                     fileContent.fieldFROM = fileContent.fieldFROM & currentLine
                                     currentLine = sr.ReadLine
                                     lines += 1
@@ -93,7 +93,7 @@ Partial Public Class frmMain
                                 currentLine = sr.ReadLine
                                 lines += 1
                                 backtrace = True
-                                Do While currentLine.Length > 0 AndAlso (Char.IsWhiteSpace(currentLine, 0) OrElse currentLine.StartsWith("=?"))
+                                Do While Not currentLine Is Nothing AndAlso currentLine.Length > 0 AndAlso (Char.IsWhiteSpace(currentLine, 0) OrElse currentLine.StartsWith("=?"))
                                     fileContent.fieldSUBJECT = fileContent.fieldSUBJECT & currentLine
                                     currentLine = sr.ReadLine
                                     lines += 1
@@ -519,6 +519,7 @@ Partial Public Class frmMain
                 End Using
             End Using
         Catch ex As Exception
+            ADList = Nothing
         End Try
     End Sub
 

@@ -437,10 +437,12 @@ Partial Public Class frmMain
             If regKey Is Nothing OrElse regKey.ValueCount <= 0 Then
                 displaySync("noIMFC")
                 MsgBox(getString("0132"), MsgBoxStyle.OkOnly, "SmartIMF Manager")
+                If regKey IsNot Nothing Then regKey.Close()
                 Exit Sub
             End If
             ' Each value name under the key is one sender. The values themselves are not read.
             Dim names As String() = regKey.GetValueNames()
+            regKey.Close()
 
             itemCount = 0
             Using wlXML As New dsWhitelistRules
@@ -449,7 +451,7 @@ Partial Public Class frmMain
                         wlXML.ReadXml(wlFile, XmlReadMode.IgnoreSchema)
                     End If
                 Catch ex As Exception
-                    If MsgBox(getString("0243"), MsgBoxStyle.Critical Or MsgBoxStyle.Question Or MsgBoxStyle.YesNo, getString("0239")) = MsgBoxResult.Yes Then
+                    If MsgBox(getString("0243"), MsgBoxStyle.Exclamation Or MsgBoxStyle.YesNo, getString("0239")) = MsgBoxResult.Yes Then
                         Try
                             If File.Exists(appPath & "BACKUP-WhitelistRules.xml") Then
                                 ' The backup is loaded into wlXML, so imported senders are added
@@ -478,7 +480,7 @@ Partial Public Class frmMain
                         Dim newRule As dsWhitelistRules.tblRulesRow = wlXML.tblRules.NewtblRulesRow
                         ' "FROM: " is six characters, so 6 + 93 keeps the rule name at 99
                         ' characters.
-                        If item.Length > 94 Then
+                        If item.Length > 93 Then
                             newRule.r_Name = "FROM: " + item.Trim.Substring(0, 93)
                         Else
                             newRule.r_Name = "FROM: " + item.Trim()
@@ -488,7 +490,7 @@ Partial Public Class frmMain
                         Dim newLines As dsWhitelistRules.tblRuleLinesRow = wlXML.tblRuleLines.NewtblRuleLinesRow
                         newLines.l_Field = "From:"
                         ' The search value is also capped at 99 characters.
-                        If item.Length > 100 Then
+                        If item.Length > 99 Then
                             newLines.l_SearchValue = item.Trim.Substring(0, 99)
                         Else
                             newLines.l_SearchValue = item.Trim()

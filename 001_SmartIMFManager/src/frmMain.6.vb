@@ -92,7 +92,7 @@ Partial Public Class frmMain
                             ' This runs only when the existing rules file cannot be read. If the
                             ' user answers No, the import goes on with an empty rule set.
                             If MsgBox(getString("0243"), _
-                                      MsgBoxStyle.YesNo + MsgBoxStyle.Critical + MsgBoxStyle.Question, _
+                                      MsgBoxStyle.YesNo + MsgBoxStyle.Exclamation, _
                                       getString("0239")) = MsgBoxResult.Yes Then
                                 ' restore backup rules
                                 Try
@@ -128,10 +128,10 @@ Partial Public Class frmMain
                             Try
                                 ' create new rule
                                 Dim newRuleRow As dsWhitelistRules.tblRulesRow = rulesDS.tblRules.NewtblRulesRow()
-                                ' Lines were trimmed when read, so lines over 94 characters keep
+                                ' Lines were trimmed when read, so lines over 93 characters keep
                                 ' their first 93. With the "FROM: " prefix, a 120-character
                                 ' address gives a 99-character name.
-                                If csvFileLine.Length > 94 Then
+                                If csvFileLine.Length > 93 Then
                                     newRuleRow.r_Name = "FROM: " & csvFileLine.Trim().Substring(0, 93)
                                 Else
                                     newRuleRow.r_Name = "FROM: " & csvFileLine.Trim()
@@ -141,8 +141,8 @@ Partial Public Class frmMain
                                 ' add rule line
                                 Dim newLineRow As dsWhitelistRules.tblRuleLinesRow = rulesDS.tblRuleLines.NewtblRuleLinesRow()
                                 newLineRow.l_Field = "From:"
-                                ' Lines over 100 characters keep their first 99.
-                                If csvFileLine.Length > 100 Then
+                                ' Lines over 99 characters keep their first 99.
+                                If csvFileLine.Length > 99 Then
                                     newLineRow.l_SearchValue = csvFileLine.Trim().Substring(0, 99)
                                 Else
                                     newLineRow.l_SearchValue = csvFileLine.Trim()
@@ -196,6 +196,7 @@ Partial Public Class frmMain
             If (Not regKey Is Nothing) AndAlso (regKey.ValueCount > 0) Then
                 IMFCinstalled = True
             End If
+            If Not regKey Is Nothing Then regKey.Close()
         Catch ex As Exception
             ' do nothing
         End Try
@@ -235,12 +236,12 @@ Partial Public Class frmMain
     Private Sub setFonts()
 
         ' list font
-        If dgvSpam.DefaultCellStyle.Font IsNot oSettings.ListFont Then
+        If Not oSettings.ListFont.Equals(dgvSpam.DefaultCellStyle.Font) Then
             dgvSpam.DefaultCellStyle.Font = New System.Drawing.Font(oSettings.ListFont, oSettings.ListFont.Style)
         End If
 
         ' message font
-        If txtMessage.Font IsNot oSettings.MsgFont Then
+        If Not oSettings.MsgFont.Equals(txtMessage.Font) Then
             txtMessage.Font = New System.Drawing.Font(oSettings.MsgFont, oSettings.MsgFont.Style)
         End If
 

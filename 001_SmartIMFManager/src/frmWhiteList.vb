@@ -31,7 +31,7 @@ Public Class frmWhiteList
             End If
         Catch ex As Exception
             If MsgBox(getString("0243"), CType(MsgBoxStyle.YesNo + _
-                        MsgBoxStyle.Critical + MsgBoxStyle.Question, MsgBoxStyle), getString("0239")) = MsgBoxResult.Yes = True Then
+                        MsgBoxStyle.Exclamation, MsgBoxStyle), getString("0239")) = MsgBoxResult.Yes = True Then
                 ' Order matters: load the backup, clear any old BAD copy so the rename cannot
                 ' collide, move the current file aside, then copy the backup into its place.
                 Try

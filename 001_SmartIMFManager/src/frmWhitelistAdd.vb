@@ -184,7 +184,7 @@ Public Class frmWhitelistAdd
                                 ' Lines that start with whitespace (folded headers) or with "=?"
                                 ' (encoded words) are continuations. They are joined without the
                                 ' line break.
-                                Do While upToSomeLine.Length > 0 AndAlso (Char.IsWhiteSpace(upToSomeLine, 0) OrElse upToSomeLine.StartsWith("=?"))
+                                Do While upToSomeLine IsNot Nothing AndAlso upToSomeLine.Length > 0 AndAlso (Char.IsWhiteSpace(upToSomeLine, 0) OrElse upToSomeLine.StartsWith("=?"))
                                     fieldvalues(0) &= upToSomeLine
                                     upToSomeLine = sr.ReadLine
                                     readcounter += 1
@@ -199,7 +199,7 @@ Public Class frmWhitelistAdd
 
                                 skipReadThisTime = True
 
-                                Do While upToSomeLine.Length > 0 AndAlso (Char.IsWhiteSpace(upToSomeLine, 0) OrElse upToSomeLine.StartsWith("=?"))
+                                Do While upToSomeLine IsNot Nothing AndAlso upToSomeLine.Length > 0 AndAlso (Char.IsWhiteSpace(upToSomeLine, 0) OrElse upToSomeLine.StartsWith("=?"))
                                     fieldvalues(1) &= upToSomeLine
                                     upToSomeLine = sr.ReadLine
                                     readcounter += 1
@@ -214,7 +214,7 @@ Public Class frmWhitelistAdd
 
                                 skipReadThisTime = True
 
-                                Do While upToSomeLine.Length > 0 AndAlso (Char.IsWhiteSpace(upToSomeLine, 0) OrElse upToSomeLine.StartsWith("=?"))
+                                Do While upToSomeLine IsNot Nothing AndAlso upToSomeLine.Length > 0 AndAlso (Char.IsWhiteSpace(upToSomeLine, 0) OrElse upToSomeLine.StartsWith("=?"))
                                     fieldvalues(2) &= upToSomeLine
                                     upToSomeLine = sr.ReadLine
                                     readcounter += 1
@@ -229,7 +229,7 @@ Public Class frmWhitelistAdd
 
                                 skipReadThisTime = True
 
-                                Do While upToSomeLine.Length > 0 AndAlso (Char.IsWhiteSpace(upToSomeLine, 0) OrElse upToSomeLine.StartsWith("=?"))
+                                Do While upToSomeLine IsNot Nothing AndAlso upToSomeLine.Length > 0 AndAlso (Char.IsWhiteSpace(upToSomeLine, 0) OrElse upToSomeLine.StartsWith("=?"))
                                     fieldvalues(3) &= upToSomeLine
                                     upToSomeLine = sr.ReadLine
                                     readcounter += 1
@@ -244,7 +244,7 @@ Public Class frmWhitelistAdd
 
                                 skipReadThisTime = True
 
-                                Do While upToSomeLine.Length > 0 AndAlso (Char.IsWhiteSpace(upToSomeLine, 0) OrElse upToSomeLine.StartsWith("=?"))
+                                Do While upToSomeLine IsNot Nothing AndAlso upToSomeLine.Length > 0 AndAlso (Char.IsWhiteSpace(upToSomeLine, 0) OrElse upToSomeLine.StartsWith("=?"))
                                     fieldvalues(4) &= upToSomeLine
                                     upToSomeLine = sr.ReadLine
                                     readcounter += 1
@@ -259,7 +259,7 @@ Public Class frmWhitelistAdd
 
                                 skipReadThisTime = True
 
-                                Do While upToSomeLine.Length > 0 AndAlso (Char.IsWhiteSpace(upToSomeLine, 0) OrElse upToSomeLine.StartsWith("=?"))
+                                Do While upToSomeLine IsNot Nothing AndAlso upToSomeLine.Length > 0 AndAlso (Char.IsWhiteSpace(upToSomeLine, 0) OrElse upToSomeLine.StartsWith("=?"))
                                     fieldvalues(5) &= upToSomeLine
                                     upToSomeLine = sr.ReadLine
                                     readcounter += 1
@@ -274,7 +274,7 @@ Public Class frmWhitelistAdd
 
                                 skipReadThisTime = True
 
-                                Do While upToSomeLine.Length > 0 AndAlso (Char.IsWhiteSpace(upToSomeLine, 0) OrElse upToSomeLine.StartsWith("=?"))
+                                Do While upToSomeLine IsNot Nothing AndAlso upToSomeLine.Length > 0 AndAlso (Char.IsWhiteSpace(upToSomeLine, 0) OrElse upToSomeLine.StartsWith("=?"))
                                     fieldvalues(6) &= upToSomeLine
                                     upToSomeLine = sr.ReadLine
                                     readcounter += 1
@@ -289,7 +289,7 @@ Public Class frmWhitelistAdd
 
                                 skipReadThisTime = True
 
-                                Do While upToSomeLine.Length > 0 AndAlso (Char.IsWhiteSpace(upToSomeLine, 0) OrElse upToSomeLine.StartsWith("=?"))
+                                Do While upToSomeLine IsNot Nothing AndAlso upToSomeLine.Length > 0 AndAlso (Char.IsWhiteSpace(upToSomeLine, 0) OrElse upToSomeLine.StartsWith("=?"))
                                     fieldvalues(7) &= upToSomeLine
                                     upToSomeLine = sr.ReadLine
                                     readcounter += 1
@@ -304,7 +304,7 @@ Public Class frmWhitelistAdd
 
                                 skipReadThisTime = True
 
-                                Do While upToSomeLine.Length > 0 AndAlso (Char.IsWhiteSpace(upToSomeLine, 0) OrElse upToSomeLine.StartsWith("=?"))
+                                Do While upToSomeLine IsNot Nothing AndAlso upToSomeLine.Length > 0 AndAlso (Char.IsWhiteSpace(upToSomeLine, 0) OrElse upToSomeLine.StartsWith("=?"))
                                     fieldvalues(8) &= upToSomeLine
                                     upToSomeLine = sr.ReadLine
                                     readcounter += 1

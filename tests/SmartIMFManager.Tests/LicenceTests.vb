@@ -50,6 +50,9 @@ Public Class LicenceTests
             pump.Start()
             SmartIMFManager.My.MyProject.Application.Run({cmdline})
         End Using
+        ' A start that exits from its Load leaves Application.Exit's quit message queued; taken here, it
+        ' cannot end the next run on this thread at once.
+        Application.DoEvents()
         Return msgs
     End Function
 
