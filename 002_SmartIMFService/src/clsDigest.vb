@@ -329,9 +329,10 @@ Public NotInheritable Class clsDigest
                 For Each tempUser In usersList
                     noRecips = False
                     ' An empty or Nothing first element means this user has no rows, so neither
-                    ' the user digest nor the combined copy gets anything from them.
+                    ' the user digest nor the combined copy gets anything from them. Nothing in
+                    ' place of the pair (createSpamRows failed) skips this user alone.
                     sgened = createSpamRows(DS, tempUser, sss)
-                    If sgened(0) Is Nothing Then
+                    If sgened Is Nothing OrElse sgened(0) Is Nothing Then
                         noRecips = True
                     ElseIf sgened(0).Length < 1 Then
                         noRecips = True
@@ -425,6 +426,13 @@ Public NotInheritable Class clsDigest
                 postEvent("Digest.sendDigest Send Error", ex.ToString, "error")
                 RaiseEvent doneWork()
                 Exit Sub
+            Finally
+                ' Disposing the messages closes their views and the logo file they hold open.
+                For Each m As MailMessage In msgsCombined
+                    m.Dispose()
+                Next
+                If relLogo IsNot Nothing Then relLogo.Dispose()
+                If SMTPclient IsNot Nothing Then SMTPclient.Dispose()
             End Try
 
         Catch ex As Exception
@@ -656,10 +664,10 @@ Public NotInheritable Class clsDigest
                     End If
 
                     'add the scl to the row
-                    sMSGtotSTR = sMSGtotSTR.Replace("%%_MSG_SCL_%%", "&nbsp;&nbsp;" + drr.d_EMLscl.Trim.Substring(0, 1))
-                    ' Only the first character of the trimmed SCL value is shown. In HTML it is
-                    ' padded with two non-breaking spaces.
-                    sMSGtotTXT = sMSGtotTXT.Replace("%%_MSG_SCL_%%", drr.d_EMLscl.Trim.Substring(0, 1))
+                    sMSGtotSTR = sMSGtotSTR.Replace("%%_MSG_SCL_%%", "&nbsp;&nbsp;" + Left(drr.d_EMLscl.Trim, 1))
+                    ' Only the first character of the trimmed SCL value is shown, none for a
+                    ' message without X-SCL. In HTML it is padded with two non-breaking spaces.
+                    sMSGtotTXT = sMSGtotTXT.Replace("%%_MSG_SCL_%%", Left(drr.d_EMLscl.Trim, 1))
                     If gSettings.ShowSubject Then
                         If drr.d_EMLsubj.Trim.Length > 50 Then
                             sMSGtotSTR = sMSGtotSTR.Replace("%%_MSG_SUBJECT_%%", System.Net.WebUtility.HtmlEncode(drr.d_EMLsubj.Trim.Substring(0, 47) + "..."))
@@ -972,10 +980,10 @@ Public NotInheritable Class clsDigest
                                 'SCL filter
                                 If FilterSCL <> 0 Then
                                     ' The SCL test uses only the first character of the X-SCL
-                                    ' value. A non-numeric character counts as 0, so such a
-                                    ' message always passes the filter. With FilterSCL 5, SCL 4 is
-                                    ' kept and SCL 7 is skipped.
-                                    sclChar = head.fieldSCL.Trim.Substring(0, 1)
+                                    ' value. A non-numeric character or a missing X-SCL counts as
+                                    ' 0, so such a message always passes the filter. With
+                                    ' FilterSCL 5, SCL 4 is kept and SCL 7 is skipped.
+                                    sclChar = Left(head.fieldSCL.Trim, 1)
                                     sclValue = 0
                                     If IsNumeric(sclChar) Then
                                         sclValue = CInt(sclChar)
@@ -1004,15 +1012,15 @@ Public NotInheritable Class clsDigest
                                     If FilterSame Then
                                         ' With FilterSame on, an entry is skipped when the
                                         ' recipient appears in X-Sender or From:, or when the
-                                        ' sender appears in To: or in the X-Receiver list. Each
-                                        ' test is a substring match.
+                                        ' sender (if there is an X-Sender) appears in To: or in the
+                                        ' X-Receiver list. Each test is a substring match.
                                         If head.fieldSENDER.Contains(recip) Then
                                             skipEntry = True
                                         ElseIf head.fieldFROM.Contains(recip) Then
                                             skipEntry = True
-                                        ElseIf head.fieldTO.Contains(head.fieldSENDER) Then
+                                        ElseIf head.fieldSENDER.Length > 0 AndAlso head.fieldTO.Contains(head.fieldSENDER) Then
                                             skipEntry = True
-                                        ElseIf head.fieldRECIP.Contains(head.fieldSENDER) Then
+                                        ElseIf head.fieldSENDER.Length > 0 AndAlso head.fieldRECIP.Contains(head.fieldSENDER) Then
                                             skipEntry = True
                                         Else
                                             skipEntry = False

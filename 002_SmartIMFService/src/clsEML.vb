@@ -151,7 +151,7 @@ Public NotInheritable Class clsWhitelist
                                         Next
                                     End If
                                 End If
-                            Loop While fileLine IsNot Nothing AndAlso fileLineCount <> maxReadLines
+                            Loop While fileLine IsNot Nothing AndAlso fileLineCount < maxReadLines
                         Else
                             headerData.Clear() 'Just to be safe
                             Exit Try
@@ -238,6 +238,7 @@ evalEnd:
                             Continue For
                         End If
                         '------------------------ Standard Test ----------------------------------
+                        Dim testPassed As Boolean = False 'a test counts once, however many lines pass it
                         For Each actString In headerData
                             Try
                                 If releaseMsgID.Length = 0 AndAlso actString.StartsWith("Subject:", StringComparison.CurrentCultureIgnoreCase) Then
@@ -246,14 +247,16 @@ evalEnd:
                                 If Not rule.value.StartsWith("!=") Then
                                     If actString.ToLower.Contains(rule.value.ToLower.Trim) Then
                                         If actString.StartsWith(rule.field.ToString.Trim, StringComparison.CurrentCultureIgnoreCase) OrElse rule.field.ToLower = "<any>" Then
-                                            matchItemCount += 1
+                                            If Not testPassed Then matchItemCount += 1
+                                            testPassed = True
                                             statusList &= "FIELD: [ " & rule.field.ToString & " ]  " & "VALUE: [ " & rule.value.ToString & " ]" & ControlChars.CrLf & "PASS: [ " & actString & " ]" & ControlChars.CrLf
                                         End If
                                     End If
                                 Else
                                     If somethingHit AndAlso Not actString.ToLower.Contains(rule.value.Substring(2).ToLower.Trim) Then 'field did not include optional value
                                         If actString.StartsWith(rule.field.ToString.Trim, StringComparison.CurrentCultureIgnoreCase) OrElse rule.field.ToLower = "<any>" Then
-                                            matchItemCount += 1
+                                            If Not testPassed Then matchItemCount += 1
+                                            testPassed = True
                                             statusList &= "FIELD: [ " & rule.field.ToString & " ]  " & "VALUE: [ " & rule.value.ToString & " ]" & ControlChars.CrLf & "PASS: [ " & actString & " ]" & ControlChars.CrLf
                                         End If
                                     End If

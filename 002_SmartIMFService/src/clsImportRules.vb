@@ -32,7 +32,9 @@ Public NotInheritable Class clsImportRules
                         Dim currentAppend As String = My.Computer.FileSystem.ReadAllText(transaction.FullName).Trim
 
                         ' Each entry has the form "value|field", for example "@example.org|From".
+                        ' An entry without the separator (an empty or cut file) is skipped.
                         Dim currentAppendParts() As String = currentAppend.Split("|"c)
+                        If currentAppendParts.Length < 2 Then Continue For
                         If currentAppendParts(0).StartsWith("@") Then
                             Dim usernameParts() As String = currentAppendParts(0).Substring(1).Split("."c)
 
@@ -84,13 +86,14 @@ Public NotInheritable Class clsImportRules
 
                     For Each crwr As String In currentWhitelistChanges
                         ' Apostrophes are escaped because both parts are placed inside quoted
-                        ' literals in the Select filters below.
+                        ' literals in the Select filters below; the rows store them as given.
                         Dim escapedcrwr As String = EscapeApostrophe(crwr)
-                        Dim crwrParts() As String = escapedcrwr.Split("|"c)
+                        Dim escapedParts() As String = escapedcrwr.Split("|"c)
+                        Dim crwrParts() As String = crwr.Split("|"c)
 
                         ' Rows added earlier in this loop are searched too, so an entry repeated
                         ' in one batch is added only once.
-                        Dim rulelineRow() As dsWhitelistRules.tblRuleLinesRow = .tblRuleLines.Select("l_Field LIKE '" & crwrParts(1).Trim & ":' AND l_SearchValue LIKE '" & crwrParts(0).Trim.ToLower & "'")
+                        Dim rulelineRow() As dsWhitelistRules.tblRuleLinesRow = .tblRuleLines.Select("l_Field LIKE '" & escapedParts(1).Trim & ":' AND l_SearchValue LIKE '" & escapedParts(0).Trim.ToLower & "'")
 
                         If rulelineRow.Length < 1 Then
                             Dim newTemplateName As String
@@ -135,7 +138,7 @@ Public NotInheritable Class clsImportRules
 
                             ' Each header field name is added only once, however many rules use
                             ' it.
-                            Dim rwHeaderFieldRow() As dsWhitelistRules.tblHeaderFieldsRow = .tblHeaderFields.Select("FieldName LIKE '" & crwrParts(1).Trim & ":'")
+                            Dim rwHeaderFieldRow() As dsWhitelistRules.tblHeaderFieldsRow = .tblHeaderFields.Select("FieldName LIKE '" & escapedParts(1).Trim & ":'")
 
                             If rwHeaderFieldRow.Length < 1 Then
                                 Try

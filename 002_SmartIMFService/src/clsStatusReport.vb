@@ -20,8 +20,8 @@ Public NotInheritable Class clsStatusReport
     ''' Exceptions are caught and logged through postEvent.
     ''' </summary>
     Public Sub sendStatus()
+        Dim message As MailMessage = New MailMessage()
         Try
-            Dim message As MailMessage = New MailMessage()
             Dim mailStr As String = String.Empty
             Dim sb As New StringBuilder
             Dim rules As String = String.Empty
@@ -47,7 +47,7 @@ Public NotInheritable Class clsStatusReport
                 If InStr(toAddress, ";", CompareMethod.Text) > 0 Then toAddress = toAddress.Replace(";", ",")
 
                 If toAddress.Contains(",") Then
-                    Dim addressArray() As String = toAddress.Split(",".ToCharArray)
+                    Dim addressArray() As String = toAddress.Split(",".ToCharArray, StringSplitOptions.RemoveEmptyEntries)
 
                     For Each address As String In addressArray
                         message.To.Add(address)
@@ -479,6 +479,9 @@ Public NotInheritable Class clsStatusReport
         Catch ex As Exception
             postEvent("sendStatus Error", ex.ToString, "error")
             RaiseEvent doneWork()
+        Finally
+            ' Disposing the message closes its views and the logo file the HTML view holds open.
+            message.Dispose()
         End Try
     End Sub
 

@@ -65,4 +65,34 @@ Public Class DigestTests
         Assert.Equal({"admin@example.com", "alice@example.com", "bob@example.com"}, sentTo.ToArray)
     End Sub
 
+    ' Digest settings with no copy address, and yesterday's spam for Alice without an X-SCL header
+    ' and for Bob with SCL 3; the digest then sends one mail to each.
+    Private Function digestToEachUser(ByVal filterSCL As String) As String()
+        Using ds As New dsSpamDigest
+            Dim g As dsSpamDigest.tblGlobalRow = ds.tblGlobal.NewtblGlobalRow
+            g.g_DigestEnabled = True
+            g.g_FilterSCL = filterSCL
+            ds.tblGlobal.Rows.Add(g)
+            ds.WriteXml(Path.Combine(GetMyDir(), digestXML), XmlWriteMode.WriteSchema)
+        End Using
+        Dim spam As String = "From: offers@spam.test" & vbCrLf & "Subject: Offer" & vbCrLf
+        File.WriteAllText(Path.Combine(archive, "alice.EML"), "X-Receiver: alice@example.com" & vbCrLf & spam & vbCrLf & "body" & vbCrLf)
+        File.WriteAllText(Path.Combine(archive, "bob.EML"), "X-Receiver: bob@example.com" & vbCrLf & spam & "X-SCL: 3" & vbCrLf & vbCrLf & "body" & vbCrLf)
+        For Each f As String In Directory.GetFiles(archive)
+            File.SetLastWriteTime(f, Today.AddDays(-1).AddHours(12))
+        Next
+        Call New clsDigest().sendDigest()
+        Return Directory.GetFiles(pickup, "*.eml").Select(Function(m) File.ReadAllLines(m).First(Function(l) l.StartsWith("To: ")).Substring(4)).OrderBy(Function(a) a).ToArray
+    End Function
+
+    <Fact>
+    Public Sub DigestGoesToEveryUserWhenAMessageHasNoSCL()
+        Assert.Equal({"alice@example.com", "bob@example.com"}, digestToEachUser("None"))
+    End Sub
+
+    <Fact>
+    Public Sub DigestSCLFilterPassesAMessageWithoutSCL()
+        Assert.Equal({"alice@example.com", "bob@example.com"}, digestToEachUser("5"))
+    End Sub
+
 End Class

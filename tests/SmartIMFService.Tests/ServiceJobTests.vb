@@ -132,6 +132,18 @@ Public Class ServiceJobTests
     End Sub
 
     <Fact>
+    Public Sub WhitelistCountsATestOnceHoweverManyLinesPassIt()
+        writeRules({"Partner invoices", "<any>=@x.org", "Subject:=invoice"})
+        Call New clsRulesLoad().loadWhitelist()
+        File.WriteAllText(Path.Combine(archive, "hello.EML"), "From: a@x.org" & vbCrLf & "Reply-To: a@x.org" & vbCrLf & "Subject: Hello" & vbCrLf & vbCrLf & "body" & vbCrLf)
+        eml("invoice", "a@x.org", "Your invoice", 5, 0)
+        Dim wl As New clsWhitelist
+        wl.forceEnqueue = True
+        wl.processEML()
+        Assert.Equal({"hello.EML"}, archived())
+    End Sub
+
+    <Fact>
     Public Sub ExpiryDeletesByAgeAndBySCL()
         eml("old", "a@y.org", "Old", 2, 40)
         eml("scl8", "b@y.org", "High", 8, 10)
@@ -187,6 +199,16 @@ Public Class ServiceJobTests
     End Sub
 
     <Fact>
+    Public Sub StatusReportGoesToARecipientListEndingInASeparator()
+        oSettings.StatusReportRecipient = "admin@example.com;"
+        Dim sr As New clsStatusReport
+        sr.sendStatus()
+        Dim mails() As String = Directory.GetFiles(pickup, "*.eml")
+        Assert.Single(mails)
+        Assert.Contains("To: admin@example.com" & vbCrLf, File.ReadAllText(mails(0)))
+    End Sub
+
+    <Fact>
     Public Sub UserRuleImportAddsRulesButNoFreeMailDomain()
         File.WriteAllText(Path.Combine(archive, "u1.tmp"), "@newfriend.example|From")
         File.WriteAllText(Path.Combine(archive, "u2.tmp"), "@gmail.com|From")
@@ -198,6 +220,28 @@ Public Class ServiceJobTests
             Dim lines = ds.tblRuleLines.Rows.Cast(Of dsWhitelistRules.tblRuleLinesRow).ToArray
             Assert.Equal({"@newfriend.example"}, lines.Select(Function(l) l.l_SearchValue).ToArray)
             Assert.Equal("From:", lines(0).l_Field)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub UserRuleImportKeepsAnApostropheAsGiven()
+        File.WriteAllText(Path.Combine(archive, "u1.tmp"), "o'brien@example.org|From")
+        Call New clsImportRules().ruleImport()
+        Using ds As New dsWhitelistRules
+            ds.ReadXml(rulesFile, XmlReadMode.IgnoreSchema)
+            Assert.Equal("o'brien@example.org", ds.tblRuleLines.Rows.Cast(Of dsWhitelistRules.tblRuleLinesRow).Single().l_SearchValue)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub UserRuleImportSkipsAnEntryWithoutSeparator()
+        File.WriteAllText(Path.Combine(archive, "u1.tmp"), "")
+        File.WriteAllText(Path.Combine(archive, "u2.tmp"), "@newfriend.example|From")
+        Call New clsImportRules().ruleImport()
+        Assert.Empty(archived())
+        Using ds As New dsWhitelistRules
+            ds.ReadXml(rulesFile, XmlReadMode.IgnoreSchema)
+            Assert.Equal("@newfriend.example", ds.tblRuleLines.Rows.Cast(Of dsWhitelistRules.tblRuleLinesRow).Single().l_SearchValue)
         End Using
     End Sub
 
