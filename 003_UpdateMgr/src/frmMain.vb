@@ -217,6 +217,7 @@ Public Class frmMain
 
         Dim sRet As String = ""
         Dim tempFolder As String = ""
+        Dim updateFailed As Boolean = False
 
         tempFolder = unzipUpdate(workingFile)
 
@@ -278,7 +279,8 @@ Public Class frmMain
             Select Case sSvcStatus
                 Case "not installed", "error"
                     post("FAIL: " & sService & " service error or not installed", True)
-                    Exit Sub
+                    updateFailed = True
+                    GoTo restartAll
                 Case "running"
                     post("Stopping " & sService & " service: ", False)
                     sNewSvcStatus = manageService("stop", sService)
@@ -287,7 +289,8 @@ Public Class frmMain
                     Else
                         post("STILL RUNNING", True)
                         post("FAIL: Unable to stop the service " & sService, True)
-                        Exit Sub
+                        updateFailed = True
+                        GoTo restartAll
                     End If
                 Case "stopped"
                     post(sService & " service is stopped", True)
@@ -306,7 +309,8 @@ Public Class frmMain
         sRet = copyFiles(tempFolder)
         post(sRet, True)
         If sRet.StartsWith("FAIL:") Then
-            Exit Sub
+            updateFailed = True
+            GoTo restartAll
         Else
             pBar.Value = 60
             lblProg.Text = "60%"
@@ -319,7 +323,9 @@ Public Class frmMain
         Activate()
         post(sRet, True)
 
-        ' restart any services that were stopped if they were originally running
+        ' restart any services that were stopped if they were originally running, and the
+        ' program, also when the update failed after closing them
+restartAll:
         Dim svcArray() As String
         Dim sNewStatus As String
 
@@ -346,6 +352,7 @@ Public Class frmMain
 
         post("Restarting " & oSettings.targetAppName, True)
         Process.Start(Path.Combine(appPath, oSettings.targetAppFile))
+        If updateFailed Then Exit Sub
 
         pBar.Value = 90
         lblProg.Text = "90%"

@@ -104,11 +104,16 @@ Public Class UpdateTests
         Dim server As String = Directory.CreateDirectory(Path.Combine(dir, "server")).FullName
         File.WriteAllText(Path.Combine(install, "notes.txt"), "old")
         File.WriteAllText(Path.Combine(install, "UpdateMgr.exe"), "running")
-        'installed program 1.0.0.0 (a name no real program has, as the update closes it): a managed exe that exits at once
+        'installed program 1.0.0.0 (a name no real program has, as the update closes it): a managed exe that writes started.txt and exits
+        Dim started As String = Path.Combine(install, "started.txt")
         Dim ab As AssemblyBuilder = AppDomain.CurrentDomain.DefineDynamicAssembly(New AssemblyName("UpdTestTarget") With {.Version = New Version(1, 0, 0, 0)}, AssemblyBuilderAccess.Save, install)
         Dim tb As TypeBuilder = ab.DefineDynamicModule("UpdTestTarget", "UpdTestTarget.exe").DefineType("P")
         Dim mb As MethodBuilder = tb.DefineMethod("Main", MethodAttributes.Public Or MethodAttributes.Static, Nothing, Type.EmptyTypes)
-        mb.GetILGenerator().Emit(OpCodes.Ret)
+        Dim il As ILGenerator = mb.GetILGenerator()
+        il.Emit(OpCodes.Ldstr, started)
+        il.Emit(OpCodes.Ldstr, "started")
+        il.Emit(OpCodes.Call, GetType(File).GetMethod("WriteAllText", {GetType(String), GetType(String)}))
+        il.Emit(OpCodes.Ret)
         tb.CreateType()
         ab.SetEntryPoint(mb)
         ab.Save("UpdTestTarget.exe")
@@ -148,6 +153,33 @@ Public Class UpdateTests
             zf("notes.txt").Extract(ms)
             Assert.Equal("old", Text.Encoding.UTF8.GetString(ms.ToArray()))
         End Using
+
+        'an update whose files cannot be copied still starts the program it closed
+        waitForFile(started)
+        File.Delete(started)
+        Using zf As New ZipFile
+            zf.AddEntry("manifest.txt", "kill=UpdTestTarget" & vbCrLf & "file=missing.txt")
+            zf.Save(Path.Combine(server, "update.zip"))
+        End Using
+        appPath = mgrDir
+        f = startMain()
+        waitFor(f, "UPDATE AVAILABLE")
+        appPath = install
+        f.cmdUpdate.PerformClick()
+        waitFor(f, "Restarting SmartIMF Manager")
+        sOut = f.txtOutput.Text
+        f.Close()
+        Assert.Contains("FAIL: Copy files", sOut)
+        Assert.DoesNotContain("Update Completed", sOut)
+        waitForFile(started)
+        Assert.True(File.Exists(started))
+    End Sub
+
+    Private Shared Sub waitForFile(ByVal sFile As String)
+        Dim until As Date = Now.AddSeconds(20)
+        Do While Not File.Exists(sFile) AndAlso Now < until
+            Thread.Sleep(20)
+        Loop
     End Sub
 
 End Class
