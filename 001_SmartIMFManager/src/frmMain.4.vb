@@ -501,6 +501,9 @@ Partial Public Class frmMain
                     adSearch.PropertyNamesOnly = True
                     ' Mono's DirectorySearcher has no Sort (it throws NotImplementedException), so the
                     ' results come in the directory's order; Mono's filter parser takes no blanks between terms.
+                    ' A non-zero PageSize turns on a paged search, so directories with more objects
+                    ' than one server page still return every match.
+                    adSearch.PageSize = 500
 
                     Using adResults As SearchResultCollection = adSearch.FindAll
                         Dim currEntry As SearchResult

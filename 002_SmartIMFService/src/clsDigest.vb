@@ -1169,7 +1169,7 @@ Public NotInheritable Class clsDigest
                                 recipLoop += 1
                                 alreadyRead = True
                                 'include folded continuation lines
-                                While line.Length > 0 AndAlso (Char.IsWhiteSpace(line, 0) OrElse line.StartsWith("=?"))
+                                While line IsNot Nothing AndAlso line.Length > 0 AndAlso (Char.IsWhiteSpace(line, 0) OrElse line.StartsWith("=?"))
                                     ' A continuation line starts with white space or with "=?" (an
                                     ' encoded word). It is appended as is, including its leading
                                     ' white space, and the extra spaces are collapsed further
@@ -1185,7 +1185,7 @@ Public NotInheritable Class clsDigest
                                 recipLoop += 1
                                 alreadyRead = True
                                 'include folded continuation lines
-                                While line.Length > 0 AndAlso (Char.IsWhiteSpace(line, 0) OrElse line.StartsWith("=?"))
+                                While line IsNot Nothing AndAlso line.Length > 0 AndAlso (Char.IsWhiteSpace(line, 0) OrElse line.StartsWith("=?"))
                                     head.fieldFROM &= line
                                     line = EmlReader.ReadLine
                                     recipLoop += 1
@@ -1197,15 +1197,16 @@ Public NotInheritable Class clsDigest
                                 recipLoop += 1
                                 alreadyRead = True
                                 'include folded continuation lines
-                                While line.Length > 0 AndAlso (Char.IsWhiteSpace(line, 0) OrElse line.StartsWith("=?"))
+                                While line IsNot Nothing AndAlso line.Length > 0 AndAlso (Char.IsWhiteSpace(line, 0) OrElse line.StartsWith("=?"))
                                     head.fieldSUBJECT &= line
                                     line = EmlReader.ReadLine
                                     recipLoop += 1
                                 End While
                                 headerCount += 1
                             ElseIf line.StartsWith("X-SCL:", StringComparison.CurrentCultureIgnoreCase) AndAlso line.Length > 7 Then
+                                ' X-SCL occurs many times; only its first line counts as a header.
+                                If head.fieldSCL.Length = 0 Then headerCount += 1
                                 head.fieldSCL = Trim(line.Substring(7))
-                                headerCount += 1
                             End If
 
                             recipLoop += 1

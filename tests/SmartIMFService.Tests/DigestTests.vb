@@ -95,4 +95,10 @@ Public Class DigestTests
         Assert.Equal({"alice@example.com", "bob@example.com"}, digestToEachUser("5"))
     End Sub
 
+    <Fact>
+    Public Sub DigestFindsTheRecipientAfterSeveralSCLLines()
+        File.WriteAllText(Path.Combine(archive, "carol.EML"), String.Concat(Enumerable.Repeat("X-SCL: 3" & vbCrLf, 5)) & "X-Receiver: carol@example.com" & vbCrLf & vbCrLf & "body" & vbCrLf)
+        Assert.Equal({"alice@example.com", "bob@example.com", "carol@example.com"}, digestToEachUser("None"))
+    End Sub
+
 End Class
