@@ -212,6 +212,8 @@ Public Class ServiceJobTests
     Public Sub UserRuleImportAddsRulesButNoFreeMailDomain()
         File.WriteAllText(Path.Combine(archive, "u1.tmp"), "@newfriend.example|From")
         File.WriteAllText(Path.Combine(archive, "u2.tmp"), "@gmail.com|From")
+        ' An entry without the separator (an empty queue file) is skipped and its file deleted too.
+        File.WriteAllText(Path.Combine(archive, "u3.tmp"), "")
         Dim import As New clsImportRules
         import.ruleImport()
         Assert.Empty(archived())
@@ -230,18 +232,6 @@ Public Class ServiceJobTests
         Using ds As New dsWhitelistRules
             ds.ReadXml(rulesFile, XmlReadMode.IgnoreSchema)
             Assert.Equal("o'brien@example.org", ds.tblRuleLines.Rows.Cast(Of dsWhitelistRules.tblRuleLinesRow).Single().l_SearchValue)
-        End Using
-    End Sub
-
-    <Fact>
-    Public Sub UserRuleImportSkipsAnEntryWithoutSeparator()
-        File.WriteAllText(Path.Combine(archive, "u1.tmp"), "")
-        File.WriteAllText(Path.Combine(archive, "u2.tmp"), "@newfriend.example|From")
-        Call New clsImportRules().ruleImport()
-        Assert.Empty(archived())
-        Using ds As New dsWhitelistRules
-            ds.ReadXml(rulesFile, XmlReadMode.IgnoreSchema)
-            Assert.Equal("@newfriend.example", ds.tblRuleLines.Rows.Cast(Of dsWhitelistRules.tblRuleLinesRow).Single().l_SearchValue)
         End Using
     End Sub
 
