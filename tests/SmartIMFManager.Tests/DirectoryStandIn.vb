@@ -29,6 +29,8 @@ Public Class DirectoryStandIn
 
     Public Sub Dispose() Implements IDisposable.Dispose
         node.Kill()
-        node.WaitForExit()
+        ' Mono now and then misses the end of a killed child, which then stays a zombie, and an unbounded
+        ' wait never returns. The killed server's port is free either way.
+        node.WaitForExit(5000)
     End Sub
 End Class
