@@ -454,13 +454,18 @@ Public Class DialogTests
         Assert.True(File.Exists(Path.Combine(dir, "BACKUP-SpamDigest.xml")))
     End Sub
 
-    <Fact>
-    Public Sub AnUnreadableSpamDigestIsRestoredFromItsBackup()
+    ' A SpamDigest.xml that cannot be read, beside a good backup of it.
+    Private Sub WriteUnreadableDigestWithBackup()
         Using ds As New dsSpamDigest
             ds.tblGlobal.Rows.Add("saved@corp.local", False, False, "false", "None", False, True, False, False)
             ds.WriteXml(Path.Combine(dir, "BACKUP-SpamDigest.xml"), XmlWriteMode.WriteSchema)
         End Using
         File.WriteAllText(Path.Combine(dir, "SpamDigest.xml"), "not xml")
+    End Sub
+
+    <Fact>
+    Public Sub AnUnreadableSpamDigestIsRestoredFromItsBackup()
+        WriteUnreadableDigestWithBackup()
         Dim shown As String = ""
         answers.Enqueue(DialogResult.Yes)
         OnShown(Of frmDigest)(Sub(f)
@@ -475,11 +480,7 @@ Public Class DialogTests
 
     <Fact>
     Public Sub AnUnreadableSpamDigestIsStartedAnewWhenItsBackupIsDeclined()
-        Using ds As New dsSpamDigest
-            ds.tblGlobal.Rows.Add("saved@corp.local", False, False, "false", "None", False, True, False, False)
-            ds.WriteXml(Path.Combine(dir, "BACKUP-SpamDigest.xml"), XmlWriteMode.WriteSchema)
-        End Using
-        File.WriteAllText(Path.Combine(dir, "SpamDigest.xml"), "not xml")
+        WriteUnreadableDigestWithBackup()
         answers.Enqueue(DialogResult.No)
         OnShown(Of frmDigest)(Sub(f) f.Cancel_Button.PerformClick())
         frm.mnuSpamDigest.PerformClick()
