@@ -151,19 +151,19 @@ Public Class frmMain
         Dim bUpdate As Boolean
         Dim sNewFullVersion As String
         Dim appVersion As versionStruc
-        Dim bNewFullAvailable, bNewUpdateAvailable As Boolean
+        Dim bFullSetupInstalled, bNewUpdateAvailable As Boolean
         Dim parts() As String
-        Dim sNewBaseVersion As String
+        Dim sNewUpdateVersion As String
 
         Try
             bNewUpdateAvailable = False
-            bNewFullAvailable = False
+            bFullSetupInstalled = False
             bUpdate = False
             parts = My.Computer.FileSystem.ReadAllText(workingFile).Split("|"c)
             If File.Exists(workingFile) Then File.Delete(workingFile)
-            sNewBaseVersion = parts(0).Trim()
+            sNewUpdateVersion = parts(0).Trim()
             sNewFullVersion = parts(1).Trim()
-            post("Success: version " & sNewBaseVersion & " is available", True)
+            post("Success: version " & sNewUpdateVersion & " is available", True)
 
             appVersion = getAppVersion(Path.Combine(appPath, oSettings.targetAppFile))
             post("Checking local version: " & appVersion.major.ToString() _
@@ -173,11 +173,11 @@ Public Class frmMain
                  & " installed", True)
             sOldVersion = appVersion.major.ToString() & "-" & appVersion.minor.ToString() & "-" & appVersion.build.ToString() & "-" & appVersion.revision.ToString()
 
-            bNewFullAvailable = versionGreater(convertVersionInfo(sNewFullVersion), appVersion, True)
-            bNewUpdateAvailable = versionGreater(appVersion, convertVersionInfo(sNewBaseVersion), False)
+            bFullSetupInstalled = versionGreater(convertVersionInfo(sNewFullVersion), appVersion, True)
+            bNewUpdateAvailable = versionGreater(appVersion, convertVersionInfo(sNewUpdateVersion), False)
 
             If oSettings.ForceUpdate = True Then
-                If bNewFullAvailable = True Then
+                If bFullSetupInstalled = True Then
                     bNewUpdateAvailable = True
                 End If
             End If
@@ -188,7 +188,7 @@ Public Class frmMain
                     post("Result: Force Update", True)
                     bUpdate = True
                 Else
-                    If bNewFullAvailable = False Then
+                    If bFullSetupInstalled = False Then
                         post("Result: You must install latest full setup to update. UPDATE NOT AVAILABLE", True)
                     Else
                         post("Result: Update version newer than installed version. UPDATE AVAILABLE", True)
