@@ -207,7 +207,7 @@ Public Class frmMain
             If bUpdate = True Then cmdUpdate.Enabled = True
 
         Catch ex As Exception
-            post("ERROR: checkForUpdate(): " & ex.Message.ToString, True)
+            post("ERROR: checkForUpdate(): " & ex.Message, True)
             cmdUpdate.Enabled = False
         End Try
 
@@ -270,7 +270,6 @@ Public Class frmMain
         ' Stop any services so that we can replace the files
         Dim sSvcStatus As String
         Dim sNewSvcStatus As String
-        Dim sTemp As String
         For Each sService In man_stopServices
             sSvcStatus = manageService("status", sService)
 
