@@ -69,7 +69,7 @@ Public Module RFC2047Decoder
 
                         If lstDecFromField.Length > 0 Then
 
-                            For n As Integer = 1 To CInt(lstDecFromField.GetUpperBound(0))
+                            For n As Integer = 1 To lstDecFromField.GetUpperBound(0)
 
                                 sTmp.Append(lstDecFromField(n))
                             Next
@@ -80,7 +80,7 @@ Public Module RFC2047Decoder
 
                         If lstDecFromField.Length > 0 Then
 
-                            For i As Integer = 1 To CInt(lstDecFromField.GetUpperBound(0))
+                            For i As Integer = 1 To lstDecFromField.GetUpperBound(0)
 
                                 sTmp.Append(lstDecFromField(i))
                             Next
@@ -101,9 +101,7 @@ Public Module RFC2047Decoder
     ''' ASCII.
     ''' </summary>
     Public Function getEncodingFromEmail(ByVal filePath As String) As Encoding
-        Dim sResBuff As String
         Dim maxLines As Integer = oSettings.MaxReadLines
-        sResBuff = ""
         Try
             Using sr As New IO.StreamReader(filePath)
                 Dim linecount As Integer = 0

@@ -122,8 +122,7 @@ Module mdlGlobalization
     End Function
 
     Private Sub SetCulture(ByVal cult As String)
-        Dim displayculture As System.Globalization.CultureInfo = New System.Globalization.CultureInfo(cult)
-        System.Threading.Thread.CurrentThread.CurrentUICulture = displayculture
+        System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(cult)
     End Sub
 
     Private Sub SetResource(ByVal langPath As String)
