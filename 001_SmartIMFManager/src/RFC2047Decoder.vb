@@ -9,7 +9,7 @@ Public Module RFC2047Decoder
     ''' Decodes "=?charset?B|Q?text?=" words and passes other text through.
     ''' </summary>
     Public Function RFC2047decode(ByVal sInput As String) As String
-        Dim sTmp As New StringBuilder
+        Dim sDecoded As New StringBuilder
         Try
             ' The input is returned unchanged only when neither marker appears.
             If sInput.Contains("=?") = False AndAlso sInput.Contains("?=") = False Then
@@ -32,7 +32,7 @@ Public Module RFC2047Decoder
                 Dim sTxtType As String = "?B?"
                 ' A position of 0 does not count, because a charset must come before the marker.
                 If MimeElement.IndexOf("?B?", StringComparison.CurrentCultureIgnoreCase) <= 0 AndAlso MimeElement.IndexOf("?Q?", StringComparison.CurrentCultureIgnoreCase) <= 0 Then
-                    sTmp.Append(MimeElement)
+                    sDecoded.Append(MimeElement)
                 Else
                     ' When both markers appear, Q is used.
                     If MimeElement.IndexOf("?Q?", StringComparison.CurrentCultureIgnoreCase) > 0 Then
@@ -52,17 +52,17 @@ Public Module RFC2047Decoder
 
                         While i < txt.Length
                             Dim v As Char = txt.Chars(i)
-                            Dim carr As Char() = New Char(1) {}
+                            Dim hexPair As Char() = New Char(1) {}
                             Select Case v
                                 Case "="c
                                     ' An "=" without two following characters throws, and the
                                     ' input is returned.
-                                    carr = If(i < txt.Length - 2, New Char(1) {txt.Chars(i + 1), txt.Chars(i + 2)}, Nothing)
-                                    Dim bufs As String = myEncoding.GetString(New Byte() {Convert.ToByte(New String(carr, 0, 2), 16)})
-                                    sTmp.Append(bufs)
+                                    hexPair = If(i < txt.Length - 2, New Char(1) {txt.Chars(i + 1), txt.Chars(i + 2)}, Nothing)
+                                    Dim decodedChar As String = myEncoding.GetString(New Byte() {Convert.ToByte(New String(hexPair, 0, 2), 16)})
+                                    sDecoded.Append(decodedChar)
                                     i += 3
                                 Case Else
-                                    sTmp.Append(v)
+                                    sDecoded.Append(v)
                                     i += 1
                             End Select
                         End While
@@ -71,24 +71,24 @@ Public Module RFC2047Decoder
 
                             For n As Integer = 1 To lstDecFromField.GetUpperBound(0)
 
-                                sTmp.Append(lstDecFromField(n))
+                                sDecoded.Append(lstDecFromField(n))
                             Next
                         End If
                     Else
                         Dim bSource As Byte() = Convert.FromBase64String(lstDecFromField(0))
-                        sTmp.Append(myEncoding.GetString(bSource))
+                        sDecoded.Append(myEncoding.GetString(bSource))
 
                         If lstDecFromField.Length > 0 Then
 
                             For i As Integer = 1 To lstDecFromField.GetUpperBound(0)
 
-                                sTmp.Append(lstDecFromField(i))
+                                sDecoded.Append(lstDecFromField(i))
                             Next
                         End If
                     End If
                 End If
             Next
-            Return sTmp.ToString
+            Return sDecoded.ToString
         Catch ex As Exception
             ' The returned input carries the added leading space and the replaced tabs and quotes.
             Return sInput

@@ -129,12 +129,12 @@ Partial Module mdlGlobal
             ' For "\\srv\mail\Archive" the root is "\\srv\mail", the remainder "\Archive" and the
             ' share name "mail".
             Dim sRemainder As String = sPath.Substring(sRoot.Length)
-            Dim serverAndShare As String = ""
+            Dim shareName As String = ""
             If sRoot.StartsWith("\\") Then
-                serverAndShare = sRoot.Substring(2)
-                serverAndShare = serverAndShare.Substring(serverAndShare.IndexOf("\") + 1)
+                shareName = sRoot.Substring(2)
+                shareName = shareName.Substring(shareName.IndexOf("\") + 1)
             Else
-                serverAndShare = """" & serverAndShare.Substring(serverAndShare.IndexOf("\") + 1) & """"
+                shareName = """" & shareName.Substring(shareName.IndexOf("\") + 1) & """"
             End If
             Dim shareQuery As String = ""
             'Single Mapping
@@ -145,7 +145,7 @@ Partial Module mdlGlobal
                     .StartInfo.RedirectStandardOutput = True
                     .StartInfo.WindowStyle = ProcessWindowStyle.Hidden
                     .StartInfo.CreateNoWindow = True
-                    .StartInfo.Arguments = "SHARE """ & serverAndShare & """"
+                    .StartInfo.Arguments = "SHARE """ & shareName & """"
                     .Start()
                     shareQuery = .StandardOutput.ReadToEnd()
                     ' Output is read to the end before waiting, so NET.EXE cannot stall on a full

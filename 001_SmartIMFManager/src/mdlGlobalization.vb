@@ -56,8 +56,8 @@ Module mdlGlobalization
                 ' Only files named "resource.<culture>.resources" count, and the second
                 ' dot-separated part is the culture, so "resource.de-DE.resources" adds "de-DE".
                 If fiRes.Name.StartsWith("resource.", StringComparison.InvariantCultureIgnoreCase) = True Then
-                    Dim fileNames() As String = fiRes.Name.Split("."c)
-                    resCultures.Add(fileNames(1))
+                    Dim nameParts() As String = fiRes.Name.Split("."c)
+                    resCultures.Add(nameParts(1))
                 End If
             Next
 
@@ -105,13 +105,13 @@ Module mdlGlobalization
         Call setConrolText(frm)
     End Sub
 
-    Public Function getString(ByVal idx As String) As String
+    Public Function getString(ByVal sKey As String) As String
         Dim returnString As String = String.Empty
         Try
             ' An empty key returns an empty string. Any exception returns whatever was read so
             ' far.
-            If idx.Length > 0 Then
-                returnString = rm.GetString(idx)
+            If sKey.Length > 0 Then
+                returnString = rm.GetString(sKey)
             Else
                 Return String.Empty
             End If
