@@ -584,9 +584,9 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub dgvSpam_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles dgvSpam.KeyDown
-        ' Key 46 is Delete. The grid's own delete is off (Mono's grid deletes even when the key is
-        ' suppressed), so handleRows does the work for one row or several.
-        If e.KeyValue = 46 Then
+        ' The grid's own delete is off (Mono's grid deletes even when the key is suppressed), so
+        ' handleRows does the work for one row or several.
+        If e.KeyValue = Keys.Delete Then
             If dgvSpam.SelectedRows.Count > 0 Then
                 e.SuppressKeyPress = True
                 handleRows("delete")
