@@ -217,8 +217,7 @@ Partial Public Class frmMain
                         ' ArchiveSCL is set to 1 only when it is missing or 0, so an existing
                         ' nonzero value is kept. Opening HKLM for writing can fail without admin
                         ' rights, and that error is swallowed below.
-                        Dim stamp As Integer = CInt(regKey.GetValue("ArchiveSCL", 0))
-                        If stamp = 0 Then
+                        If CInt(regKey.GetValue("ArchiveSCL", 0)) = 0 Then
                             regKey.SetValue("ArchiveSCL", 1, Microsoft.Win32.RegistryValueKind.DWord)
                         End If
                     End If

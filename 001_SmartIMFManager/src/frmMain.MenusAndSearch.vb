@@ -176,7 +176,7 @@ Partial Class frmMain
                             Dim filterGUI As New frmFilter
                             ' The dialog starts from the current filter text, and the result
                             ' replaces it only on OK.
-                            filterGUI.viewFilter = SpamBS.Filter.ToString
+                            filterGUI.viewFilter = SpamBS.Filter
                             If filterGUI.ShowDialog(Me) = DialogResult.OK Then
                                 SpamBS.Filter = filterGUI.viewFilter
                                 ' The filter is saved right away with XMLsettings so Apply Last
@@ -428,8 +428,7 @@ miss:
             ' rows and hits at 3 and 7, LastRow goes from 10 to 3 and the view stays on row 3.
             Dim LastRow As Integer = dgvSpam.Rows.Count
             For Each row As DataGridViewRow In dgvSpam.Rows
-                Dim searchFound As String = Convert.ToString(row.Cells(ColNum).Value).ToLower
-                If searchFound.Contains(SearchValue.ToLower) Then
+                If Convert.ToString(row.Cells(ColNum).Value).ToLower.Contains(SearchValue.ToLower) Then
                     'Highlight the hit and increment results counter
                     row.Selected = True
                     results += 1

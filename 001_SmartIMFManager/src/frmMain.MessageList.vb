@@ -271,11 +271,10 @@ Partial Public Class frmMain
         Dim cacheFilePathOriginal As String
         Dim counter As Integer = 0
 
-        Dim fileCount As Integer = arg.fileCount
         Dim createFile As Boolean = False
         Dim ADtag As Boolean = arg.ADtag
 
-        If fileCount = 0 Then
+        If arg.fileCount = 0 Then
             Throw New ArgumentException(getString("0133"), "fileCount")
         End If
 

@@ -26,7 +26,7 @@ Partial Public Class frmMain
             Me.Cursor = Cursors.AppStarting
             Dim cmdline As String = ""
             If My.Application.CommandLineArgs.Count > 0 Then
-                cmdline = My.Application.CommandLineArgs(0).ToString.Trim
+                cmdline = My.Application.CommandLineArgs(0).Trim
             End If
             ' A trailing backslash is trimmed first, so "D:\App\" and "D:\App" both find
             ' SmartIMFManager.exe. appPath then always ends in "\" because later code appends file
