@@ -381,7 +381,7 @@ Partial Public Class frmMain
         Dim currentDigest As String = appPath & "SpamDigest.xml"
         Dim oldDigest As String = appPath & "OLD15-SpamDigest.xml"
         Dim isXMLvalid As Boolean
-        Dim isFileRenamed As Boolean = False
+        Dim needsConversion As Boolean = False
         isXMLvalid = False
         Try
             Using digestXML As New dsSpamDigest
@@ -397,11 +397,11 @@ Partial Public Class frmMain
                 End If
             End Using
         Catch ex As ConstraintException
-            isFileRenamed = True
+            needsConversion = True
         Catch ex As Exception
         End Try
         If Not (isXMLvalid) Then
-            If isFileRenamed Then
+            If needsConversion Then
                 Try
                     If File.Exists(oldDigest) Then
                         ' An earlier OLD15 copy is removed so the rename cannot collide with it.
@@ -409,15 +409,15 @@ Partial Public Class frmMain
                     End If
 
                     My.Computer.FileSystem.RenameFile(currentDigest, "OLD15-SpamDigest.xml")
-                    Using cd15 As New dsSpamDigest
+                    Using convertedDigest As New dsSpamDigest
                         ' Constraints are off so the rows that failed before can load. The two
                         ' user tables are cleared and the rest is written back under the current
                         ' schema.
-                        cd15.EnforceConstraints = False
-                        cd15.ReadXml(oldDigest, XmlReadMode.IgnoreSchema)
-                        cd15.tblUserList.Clear()
-                        cd15.tblADList.Clear()
-                        cd15.WriteXml(currentDigest, XmlWriteMode.WriteSchema)
+                        convertedDigest.EnforceConstraints = False
+                        convertedDigest.ReadXml(oldDigest, XmlReadMode.IgnoreSchema)
+                        convertedDigest.tblUserList.Clear()
+                        convertedDigest.tblADList.Clear()
+                        convertedDigest.WriteXml(currentDigest, XmlWriteMode.WriteSchema)
                     End Using
                 Catch ex As Exception
                     MsgBox(ex.ToString)
@@ -487,17 +487,17 @@ Partial Public Class frmMain
                         End If
                         newRule.r_Enabled = True
                         wlXML.tblRules.Rows.Add(newRule)
-                        Dim newLines As dsWhitelistRules.tblRuleLinesRow = wlXML.tblRuleLines.NewtblRuleLinesRow
-                        newLines.l_Field = "From:"
+                        Dim newRuleLine As dsWhitelistRules.tblRuleLinesRow = wlXML.tblRuleLines.NewtblRuleLinesRow
+                        newRuleLine.l_Field = "From:"
                         ' The search value is also capped at 99 characters.
                         If item.Length > 99 Then
-                            newLines.l_SearchValue = item.Trim.Substring(0, 99)
+                            newRuleLine.l_SearchValue = item.Trim.Substring(0, 99)
                         Else
-                            newLines.l_SearchValue = item.Trim()
+                            newRuleLine.l_SearchValue = item.Trim()
                         End If
-                        newLines.l_Enabled = True
-                        newLines.SetParentRow(newRule)
-                        wlXML.tblRuleLines.Rows.Add(newLines)
+                        newRuleLine.l_Enabled = True
+                        newRuleLine.SetParentRow(newRule)
+                        wlXML.tblRuleLines.Rows.Add(newRuleLine)
                         itemCount += 1
                     Catch
                     End Try

@@ -9,11 +9,11 @@ Partial Public Class frmMain
 #Region "Load Data"
 
     Private Function getHeader(ByVal filePath As String) As EMLheader
-        Dim fileContent As EMLheader
-        fileContent.fieldFROM = ""
-        fileContent.fieldTO = ""
-        fileContent.fieldSUBJECT = ""
-        fileContent.fieldSCL = ""
+        Dim header As EMLheader
+        header.fieldFROM = ""
+        header.fieldTO = ""
+        header.fieldSUBJECT = ""
+        header.fieldSCL = ""
         Dim senderAddress As String = ""
         Dim receiverAddress As String = ""
 
@@ -26,20 +26,20 @@ Partial Public Class frmMain
                 'reading the stream *IS* adding a delay
                 Dim maxReadLines As Integer = oSettings.MaxReadLines
                 Dim lines As Integer = 1
-                Dim fieldTOlines As Integer = 0
+                Dim fieldsFound As Integer = 0
                 Dim maxFields As Integer = 4
                 Dim currentLine As String = ""
-                Dim backtrace As Boolean = False
+                Dim lineReadAhead As Boolean = False
                 If sr.BaseStream.CanRead = True Then
                     Do
                         ' After a folded-header loop the next unread line is already in
-                        ' currentLine, so backtrace skips one ReadLine and lets that line be
+                        ' currentLine, so lineReadAhead skips one ReadLine and lets that line be
                         ' matched on the next pass instead of being lost.
-                        If backtrace = False Then
+                        If lineReadAhead = False Then
                             currentLine = sr.ReadLine
                         End If
-                        If backtrace = True Then
-                            backtrace = False
+                        If lineReadAhead = True Then
+                            lineReadAhead = False
                         End If
                         If Not currentLine Is Nothing Then
                             ' A blank line ends the header block, so the message body is never
@@ -64,119 +64,119 @@ Partial Public Class frmMain
                                 ' Offsets are prefix length plus one for the space: "To:" is 3 so
                                 ' 4, "From:" 6, "Subject:" 9, "X-SCL:" 7. For example, "Subject:
                                 ' Hi" gives "Hi".
-                                fileContent.fieldTO = Trim(currentLine.Substring(4))
+                                header.fieldTO = Trim(currentLine.Substring(4))
                                 currentLine = sr.ReadLine
                                 lines += 1
-                                backtrace = True
+                                lineReadAhead = True
                                 ' Lines that start with whitespace or "=?" continue the header.
                                 ' They are appended as they are, leading whitespace included, and
                                 ' cleaned up below.
                                 Do While Not currentLine Is Nothing AndAlso currentLine.Length > 0 AndAlso (Char.IsWhiteSpace(currentLine, 0) OrElse currentLine.StartsWith("=?"))
-                                    fileContent.fieldTO = fileContent.fieldTO & currentLine
+                                    header.fieldTO = header.fieldTO & currentLine
                                     currentLine = sr.ReadLine
                                     lines += 1
                                 Loop
-                                fieldTOlines = fieldTOlines + 1
+                                fieldsFound = fieldsFound + 1
                             ElseIf currentLine.StartsWith("From:", StringComparison.CurrentCultureIgnoreCase) AndAlso currentLine.Length > 6 Then
-                                fileContent.fieldFROM = Trim(currentLine.Substring(6))
+                                header.fieldFROM = Trim(currentLine.Substring(6))
                                 currentLine = sr.ReadLine
                                 lines += 1
-                                backtrace = True
+                                lineReadAhead = True
                                 Do While Not currentLine Is Nothing AndAlso currentLine.Length > 0 AndAlso (Char.IsWhiteSpace(currentLine, 0) OrElse currentLine.StartsWith("=?"))
-                                    fileContent.fieldFROM = fileContent.fieldFROM & currentLine
+                                    header.fieldFROM = header.fieldFROM & currentLine
                                     currentLine = sr.ReadLine
                                     lines += 1
                                 Loop
-                                fieldTOlines = fieldTOlines + 1
+                                fieldsFound = fieldsFound + 1
                             ElseIf currentLine.StartsWith("Subject:", StringComparison.CurrentCultureIgnoreCase) AndAlso currentLine.Length > 9 Then
-                                fileContent.fieldSUBJECT = Trim(currentLine.Substring(9))
+                                header.fieldSUBJECT = Trim(currentLine.Substring(9))
                                 currentLine = sr.ReadLine
                                 lines += 1
-                                backtrace = True
+                                lineReadAhead = True
                                 Do While Not currentLine Is Nothing AndAlso currentLine.Length > 0 AndAlso (Char.IsWhiteSpace(currentLine, 0) OrElse currentLine.StartsWith("=?"))
-                                    fileContent.fieldSUBJECT = fileContent.fieldSUBJECT & currentLine
+                                    header.fieldSUBJECT = header.fieldSUBJECT & currentLine
                                     currentLine = sr.ReadLine
                                     lines += 1
                                 Loop
-                                fieldTOlines = fieldTOlines + 1
+                                fieldsFound = fieldsFound + 1
                             ElseIf currentLine.StartsWith("X-SCL:", StringComparison.CurrentCultureIgnoreCase) AndAlso currentLine.Length > 7 Then
                                 'special: this is a valid line, but not a "field"; X-SCL occurs 10-15 times, so only its first line counts
-                                If fileContent.fieldSCL = "" Then fieldTOlines = fieldTOlines + 1
-                                fileContent.fieldSCL = Trim(currentLine.Substring(7))
+                                If header.fieldSCL = "" Then fieldsFound = fieldsFound + 1
+                                header.fieldSCL = Trim(currentLine.Substring(7))
                             End If
                             lines += 1
                         End If
-                    Loop Until fieldTOlines >= maxFields Or currentLine Is Nothing Or lines >= maxReadLines
+                    Loop Until fieldsFound >= maxFields Or currentLine Is Nothing Or lines >= maxReadLines
                 Else
-                    fileContent.fieldFROM = ""
-                    fileContent.fieldTO = ""
-                    fileContent.fieldSUBJECT = getString("0003")
-                    fileContent.fieldSCL = ""
+                    header.fieldFROM = ""
+                    header.fieldTO = ""
+                    header.fieldSUBJECT = getString("0003")
+                    header.fieldSCL = ""
                 End If
             End Using
             ' Quotes become spaces, then trimmed: "Jo" <jo@x> becomes Jo  <jo@x>, and the double
             ' space is halved further down.
-            If fileContent.fieldFROM.Contains("""") Then
-                fileContent.fieldFROM = fileContent.fieldFROM.Replace("""", " ").Trim
+            If header.fieldFROM.Contains("""") Then
+                header.fieldFROM = header.fieldFROM.Replace("""", " ").Trim
             End If
-            If fileContent.fieldTO.Contains("""") Then
-                fileContent.fieldTO = fileContent.fieldTO.Replace("""", " ").Trim
+            If header.fieldTO.Contains("""") Then
+                header.fieldTO = header.fieldTO.Replace("""", " ").Trim
             End If
             ' Angle brackets are only stripped when the whole value starts with "<", so "<jo@x>"
             ' becomes "jo@x" while "Jo <jo@x>" is kept.
-            If fileContent.fieldTO.Trim.StartsWith("<") Then
-                fileContent.fieldTO = fileContent.fieldTO.Replace("<", "")
-                fileContent.fieldTO = fileContent.fieldTO.Replace(">", "").Trim
+            If header.fieldTO.Trim.StartsWith("<") Then
+                header.fieldTO = header.fieldTO.Replace("<", "")
+                header.fieldTO = header.fieldTO.Replace(">", "").Trim
             End If
-            If fileContent.fieldFROM.Trim.StartsWith("<") Then
-                fileContent.fieldFROM = fileContent.fieldFROM.Replace("<", "")
-                fileContent.fieldFROM = fileContent.fieldFROM.Replace(">", "").Trim
+            If header.fieldFROM.Trim.StartsWith("<") Then
+                header.fieldFROM = header.fieldFROM.Replace("<", "")
+                header.fieldFROM = header.fieldFROM.Replace(">", "").Trim
             End If
-            If fileContent.fieldTO.Trim.Contains("  ") Then
+            If header.fieldTO.Trim.Contains("  ") Then
                 ' A single Replace pass halves each run of spaces, so four spaces become two, not
                 ' one.
-                fileContent.fieldTO = fileContent.fieldTO.Replace("  ", " ")
+                header.fieldTO = header.fieldTO.Replace("  ", " ")
             End If
-            If fileContent.fieldFROM.Trim.Contains("  ") Then
-                fileContent.fieldFROM = fileContent.fieldFROM.Replace("  ", " ")
+            If header.fieldFROM.Trim.Contains("  ") Then
+                header.fieldFROM = header.fieldFROM.Replace("  ", " ")
             End If
 
             If oSettings.UseCodepage = True Then
                 'decode
-                If fileContent.fieldFROM.Contains("=?") AndAlso fileContent.fieldFROM.Contains("?=") Then
-                    fileContent.fieldFROM = RFC2047Decoder.RFC2047decode(fileContent.fieldFROM).Trim
+                If header.fieldFROM.Contains("=?") AndAlso header.fieldFROM.Contains("?=") Then
+                    header.fieldFROM = RFC2047Decoder.RFC2047decode(header.fieldFROM).Trim
                 End If
-                If fileContent.fieldTO.Contains("=?") AndAlso fileContent.fieldTO.Contains("?=") Then
-                    fileContent.fieldTO = RFC2047Decoder.RFC2047decode(fileContent.fieldTO).Trim
+                If header.fieldTO.Contains("=?") AndAlso header.fieldTO.Contains("?=") Then
+                    header.fieldTO = RFC2047Decoder.RFC2047decode(header.fieldTO).Trim
                 End If
-                If fileContent.fieldSUBJECT.Contains("=?") AndAlso fileContent.fieldSUBJECT.Contains("?=") Then
-                    fileContent.fieldSUBJECT = RFC2047Decoder.RFC2047decode(fileContent.fieldSUBJECT).Trim
+                If header.fieldSUBJECT.Contains("=?") AndAlso header.fieldSUBJECT.Contains("?=") Then
+                    header.fieldSUBJECT = RFC2047Decoder.RFC2047decode(header.fieldSUBJECT).Trim
                 End If
             End If
 
             ' With no From header, the envelope sender is shown in brackets, for example "[jo@x]".
-            If fileContent.fieldFROM.Trim.Length < 1 AndAlso senderAddress.Trim.Length > 0 Then
-                fileContent.fieldFROM = "[" & senderAddress & "]"
+            If header.fieldFROM.Trim.Length < 1 AndAlso senderAddress.Trim.Length > 0 Then
+                header.fieldFROM = "[" & senderAddress & "]"
             End If
-            If fileContent.fieldTO.Trim.Length < 1 AndAlso receiverAddress.Trim.Length > 0 Then
-                fileContent.fieldTO = receiverAddress
+            If header.fieldTO.Trim.Length < 1 AndAlso receiverAddress.Trim.Length > 0 Then
+                header.fieldTO = receiverAddress
             End If
         Catch ex As IO.FileNotFoundException
-            fileContent.fieldFROM = ""
-            fileContent.fieldTO = ""
-            fileContent.fieldSUBJECT = getString("0003")
-            fileContent.fieldSCL = ""
+            header.fieldFROM = ""
+            header.fieldTO = ""
+            header.fieldSUBJECT = getString("0003")
+            header.fieldSCL = ""
         Catch ex As UnauthorizedAccessException
             'no more stupid popup-spam
-            fileContent.fieldFROM = ""
-            fileContent.fieldTO = ""
-            fileContent.fieldSUBJECT = getString("0003")
-            fileContent.fieldSCL = ""
+            header.fieldFROM = ""
+            header.fieldTO = ""
+            header.fieldSUBJECT = getString("0003")
+            header.fieldSCL = ""
         Catch ex As Exception
             MsgBox("getHeader Error:  " & vbNewLine & ex.ToString)
         End Try
 
-        Return fileContent
+        Return header
     End Function
 
     Private Sub loadDS()
@@ -318,8 +318,8 @@ Partial Public Class frmMain
                     With currFile
                         If createFile = False Then
                             ' Rows are matched to files by FileName only.
-                            Dim noResult As dsDGV.SpamRow = displayDataSet.Spam.FindByFileName(.Name)
-                            If noResult Is Nothing Then
+                            Dim cachedRow As dsDGV.SpamRow = displayDataSet.Spam.FindByFileName(.Name)
+                            If cachedRow Is Nothing Then
                                 Dim spamRow As dsDGV.SpamRow = displayDataSet.Spam.NewSpamRow
                                 Select Case arg.type
                                     Case "fast"
@@ -344,9 +344,9 @@ Partial Public Class frmMain
                                 End Select
                                 displayDataSet.Spam.AddSpamRow(spamRow)
                             Else
-                                noResult.BeginEdit()
-                                noResult.Exists = 1
-                                noResult.EndEdit()
+                                cachedRow.BeginEdit()
+                                cachedRow.Exists = 1
+                                cachedRow.EndEdit()
                             End If
                         Else
                             Dim spamRow As dsDGV.SpamRow = displayDataSet.Spam.NewSpamRow
@@ -388,11 +388,11 @@ Partial Public Class frmMain
                     End If
                 Next
 
-                Dim sIndex As Integer
+                Dim rowIndex As Integer
                 ' Walking from the last row down keeps the indexes of rows not yet visited valid
                 ' when Delete drops a row from the collection.
-                For sIndex = .Spam.Rows.Count - 1 To 0 Step -1
-                    With CType(.Spam.Rows(sIndex), dsDGV.SpamRow)
+                For rowIndex = .Spam.Rows.Count - 1 To 0 Step -1
+                    With CType(.Spam.Rows(rowIndex), dsDGV.SpamRow)
                         ' Rows still at 0 had no matching file in this scan, so they are removed.
                         ' Survivors are reset to 0 so the next load starts with every row
                         ' unmarked, and the cache is saved that way.
@@ -570,11 +570,11 @@ Partial Public Class frmMain
                 End If
                 cxmenuDGV.Show(CType(sender, Control), rect.Left + e.X, rect.Top + e.Y)
             ElseIf fastMode = True AndAlso dgvSpam.SelectedCells.Item(6).Value.ToString = "" Then
-                Dim eH As EMLheader = getHeader(localPaths.ArchiveFolderPath & "\" & dgvSpam.SelectedCells.Item(0).Value.ToString)
-                dgvSpam.SelectedCells.Item(2).Value = eH.fieldTO
-                dgvSpam.SelectedCells.Item(3).Value = eH.fieldFROM
-                dgvSpam.SelectedCells.Item(4).Value = eH.fieldSUBJECT
-                dgvSpam.SelectedCells.Item(6).Value = eH.fieldSCL
+                Dim header As EMLheader = getHeader(localPaths.ArchiveFolderPath & "\" & dgvSpam.SelectedCells.Item(0).Value.ToString)
+                dgvSpam.SelectedCells.Item(2).Value = header.fieldTO
+                dgvSpam.SelectedCells.Item(3).Value = header.fieldFROM
+                dgvSpam.SelectedCells.Item(4).Value = header.fieldSUBJECT
+                dgvSpam.SelectedCells.Item(6).Value = header.fieldSCL
             ElseIf txtMessage.Text.Length = 0 Then
                 'usually while loadLayout, looks better, but this is not really important
                 showCurrentMessage()

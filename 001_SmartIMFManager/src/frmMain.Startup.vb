@@ -114,10 +114,10 @@ Partial Public Class frmMain
             End Try
             SmartIMFHelp.HelpNamespace = "SmartIMF.chm"
             displaySync("startUp")
-            Dim df As String = System.Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles)
-            oePath = Path.Combine(df, "Outlook Express\msimn.exe")
+            Dim programFilesPath As String = System.Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles)
+            oePath = Path.Combine(programFilesPath, "Outlook Express\msimn.exe")
             If Not File.Exists(oePath) Then
-                oePath = Path.Combine(df, "Windows Mail\WinMail.exe")
+                oePath = Path.Combine(programFilesPath, "Windows Mail\WinMail.exe")
             End If
             ' oePath stays empty when neither mail client executable exists.
             If Not File.Exists(oePath) Then
