@@ -137,7 +137,6 @@ Partial Class frmMain
                 Case "mnuHelp"
                     Help.ShowHelp(Me, "SmartIMF.chm")
                 Case "mnuCheckForUpdates"
-                    '[IMF-255]
                     ' first check for UpdateMgr.exe & check for remote
                     If IO.File.Exists(Path.Combine(appPath, "UpdateMgr.exe")) Then
                         If Not isRemote Then
@@ -150,7 +149,7 @@ Partial Class frmMain
                     'handles About form
                     frmAbout.ShowDialog(Me)
                     frmAbout = Nothing
-                    '[IMF-255]
+                    ' A registration made in About can enable the update menu.
                     setUpdateMenu()
                 Case "tsbSearchFrom", "tsbSearchTo", "tsbSearchSubject"
                     ' Search textbox has criteria
