@@ -35,7 +35,7 @@ Public Class frmADsearch
             ' Index 10 is the type letter in a filter shaped like "u_Type = 'U'", so every filter
             ' set on TblADListBS must keep exactly that shape. An empty filter throws here and
             ' ends in the message box.
-            Dim typeSearch As String = TblADListBS.Filter.ToString.Substring(10, 1)
+            Dim typeSearch As String = TblADListBS.Filter.Substring(10, 1)
             Select Case CType(sender, Button).Name
                 Case "cmdSelectAll"
                     SelectType = True
@@ -53,13 +53,13 @@ Public Class frmADsearch
                 End If
             Next
         Catch ex As Exception
-            MsgBox(ex.Message.ToString())
+            MsgBox(ex.Message)
         End Try
     End Sub
 
     Private Sub cmdDeSelect_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdDeSelect.Click
         Try
-            Dim typeSearch As String = TblADListBS.Filter.ToString.Substring(10, 1)
+            Dim typeSearch As String = TblADListBS.Filter.Substring(10, 1)
             For Each row As dsSpamDigest.tblADListRow In DsSpamDigest.tblADList
                 If Not _selectedList.Contains(row.u_Email.ToLower()) Then
                     If row.u_Type = typeSearch Then
@@ -72,7 +72,7 @@ Public Class frmADsearch
                 End If
             Next
         Catch ex As Exception
-            MsgBox(ex.Message.ToString())
+            MsgBox(ex.Message)
         End Try
     End Sub
 
@@ -175,7 +175,7 @@ Public Class frmADsearch
             End Using
         Catch ex As Exception
             Me.Cursor = Cursors.Default
-            MsgBox(ex.Message.ToString())
+            MsgBox(ex.Message)
         End Try
     End Sub
 
@@ -193,7 +193,7 @@ Public Class frmADsearch
                 End If
             Next
         Catch ex As Exception
-            MsgBox(ex.Message.ToString())
+            MsgBox(ex.Message)
         End Try
     End Sub
 

@@ -69,7 +69,7 @@ Public Class frmDigest
                         If File.Exists(digestPath) Then My.Computer.FileSystem.RenameFile(digestPath, "BAD-SpamDigest.xml")
                         DsSpamDigest.WriteXml(digestPath, XmlWriteMode.WriteSchema)
                     Catch ex3 As Exception
-                        MsgBox(ex3.Message.ToString)
+                        MsgBox(ex3.Message)
                     End Try
                 End Try
             Else
@@ -81,7 +81,7 @@ Public Class frmDigest
                     If File.Exists(digestPath) Then My.Computer.FileSystem.RenameFile(digestPath, "BAD-SpamDigest.xml")
                     DsSpamDigest.WriteXml(digestPath, XmlWriteMode.WriteSchema)
                 Catch ex2 As Exception
-                    MsgBox(ex2.Message.ToString)
+                    MsgBox(ex2.Message)
                 End Try
             End If
         End Try
@@ -95,7 +95,7 @@ Public Class frmDigest
             Dim r As dsSpamDigest.tblGlobalRow = CType(DsSpamDigest.tblGlobal.Rows(0), dsSpamDigest.tblGlobalRow)
 
             If Not r.Isg_GlobalEmailNull Then
-                txtGlobalEmail.Text = r.g_GlobalEmail.ToString
+                txtGlobalEmail.Text = r.g_GlobalEmail
             End If
 
             If Not r.Isg_ShowSubjectNull Then
@@ -550,7 +550,7 @@ Public Class frmDigest
             End Using
         Catch ex As Exception
             Me.Cursor = Cursors.Default
-            MsgBox(ex.Message.ToString)
+            MsgBox(ex.Message)
         End Try
     End Sub
 

@@ -65,7 +65,7 @@ Public Class frmFilter
             ' through.
             cboUsers.EndUpdate()
 
-            MsgBox(ex.Message.ToString)
+            MsgBox(ex.Message)
         End Try
 
         If Not oSettings.ADFilterEnabled Then

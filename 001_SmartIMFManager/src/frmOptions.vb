@@ -153,7 +153,7 @@ Public Class frmOptions
                 MsgBox(String.Format(getString("0149") & ControlChars.NewLine & getString("0234"), oSettings.PickupFolderPath, sRecipient), MsgBoxStyle.OkOnly, "Pickup Folder Test - Sucess")
 
             Catch ex As Exception
-                MsgBox(String.Format(getString("0153") & ControlChars.NewLine & ControlChars.NewLine & "{0}", ex.Message.ToString), MsgBoxStyle.OkOnly, getString("0152"))
+                MsgBox(String.Format(getString("0153") & ControlChars.NewLine & ControlChars.NewLine & "{0}", ex.Message), MsgBoxStyle.OkOnly, getString("0152"))
             End Try
 
         End If

@@ -195,7 +195,7 @@ Public Class frmWhiteList
             dgvRules.Rows(e.RowIndex).ErrorText = getString("0165")  '"Name must be unique"
             dgvRules.CurrentCell = dgvRules.Rows(dgvRules.CurrentRow.Index).Cells(1)
         Else
-            MsgBox(e.Exception.Message.ToString)
+            MsgBox(e.Exception.Message)
         End If
     End Sub
 

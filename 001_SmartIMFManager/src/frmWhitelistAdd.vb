@@ -20,7 +20,7 @@ Public Class frmWhitelistAdd
             Me.Text = "Smart IMF Manager - " & getString("0322").Replace("...", String.Empty)        'Add Whitelist Rule...
         End If
 
-        loadDGV(frmMain.selectedFile.ToString)
+        loadDGV(frmMain.selectedFile)
 
         'Load XML file into DataSet
         Try
@@ -68,7 +68,7 @@ Public Class frmWhitelistAdd
         'Save dgv to tables and xml
 
         'Trap for empty rule names
-        If txtRuleName.Text.ToString.Trim.Length < 1 Then
+        If txtRuleName.Text.Trim.Length < 1 Then
             MsgBox(getString("0252"))
             txtRuleName.Focus()
             Exit Sub
@@ -174,7 +174,7 @@ Public Class frmWhitelistAdd
                             ' one space. For example, "From: a@b" (length 9 > 6) gives
                             ' Substring(6) = "a@b".
                             If upToSomeLine.StartsWith("From:", StringComparison.CurrentCultureIgnoreCase) AndAlso upToSomeLine.Length > 6 Then
-                                fieldvalues(0) = CStr(Trim(upToSomeLine.Substring(6)))
+                                fieldvalues(0) = Trim(upToSomeLine.Substring(6))
 
                                 upToSomeLine = sr.ReadLine
                                 readcounter += 1
@@ -192,7 +192,7 @@ Public Class frmWhitelistAdd
 
                                 fieldcounter += 1
                             ElseIf upToSomeLine.StartsWith("To:", StringComparison.CurrentCultureIgnoreCase) AndAlso upToSomeLine.Length > 4 Then
-                                fieldvalues(1) = CStr(Trim(upToSomeLine.Substring(4)))
+                                fieldvalues(1) = Trim(upToSomeLine.Substring(4))
 
                                 upToSomeLine = sr.ReadLine
                                 readcounter += 1
@@ -207,7 +207,7 @@ Public Class frmWhitelistAdd
 
                                 fieldcounter += 1
                             ElseIf upToSomeLine.StartsWith("Cc:", StringComparison.CurrentCultureIgnoreCase) AndAlso upToSomeLine.Length > 4 Then
-                                fieldvalues(2) = CStr(Trim(upToSomeLine.Substring(4)))
+                                fieldvalues(2) = Trim(upToSomeLine.Substring(4))
 
                                 upToSomeLine = sr.ReadLine
                                 readcounter += 1
@@ -222,7 +222,7 @@ Public Class frmWhitelistAdd
 
                                 fieldcounter += 1
                             ElseIf upToSomeLine.StartsWith("Subject:", StringComparison.CurrentCultureIgnoreCase) AndAlso upToSomeLine.Length > 9 Then
-                                fieldvalues(3) = CStr(Trim(upToSomeLine.Substring(9)))
+                                fieldvalues(3) = Trim(upToSomeLine.Substring(9))
 
                                 upToSomeLine = sr.ReadLine
                                 readcounter += 1
@@ -237,7 +237,7 @@ Public Class frmWhitelistAdd
 
                                 fieldcounter += 1
                             ElseIf upToSomeLine.StartsWith("Organization:", StringComparison.CurrentCultureIgnoreCase) AndAlso upToSomeLine.Length > 14 Then
-                                fieldvalues(4) = CStr(Trim(upToSomeLine.Substring(14)))
+                                fieldvalues(4) = Trim(upToSomeLine.Substring(14))
 
                                 upToSomeLine = sr.ReadLine
                                 readcounter += 1
@@ -252,7 +252,7 @@ Public Class frmWhitelistAdd
 
                                 fieldcounter += 1
                             ElseIf upToSomeLine.StartsWith("Delivered-To:", StringComparison.CurrentCultureIgnoreCase) AndAlso upToSomeLine.Length > 14 Then
-                                fieldvalues(5) = CStr(Trim(upToSomeLine.Substring(14)))
+                                fieldvalues(5) = Trim(upToSomeLine.Substring(14))
 
                                 upToSomeLine = sr.ReadLine
                                 readcounter += 1
@@ -267,7 +267,7 @@ Public Class frmWhitelistAdd
 
                                 fieldcounter += 1
                             ElseIf upToSomeLine.StartsWith("Return-Path:", StringComparison.CurrentCultureIgnoreCase) AndAlso upToSomeLine.Length > 13 Then
-                                fieldvalues(6) = CStr(Trim(upToSomeLine.Substring(13)))
+                                fieldvalues(6) = Trim(upToSomeLine.Substring(13))
 
                                 upToSomeLine = sr.ReadLine
                                 readcounter += 1
@@ -282,7 +282,7 @@ Public Class frmWhitelistAdd
 
                                 fieldcounter += 1
                             ElseIf upToSomeLine.StartsWith("Reply-To:", StringComparison.CurrentCultureIgnoreCase) AndAlso upToSomeLine.Length > 10 Then
-                                fieldvalues(7) = CStr(Trim(upToSomeLine.Substring(10)))
+                                fieldvalues(7) = Trim(upToSomeLine.Substring(10))
 
                                 upToSomeLine = sr.ReadLine
                                 readcounter += 1
@@ -297,7 +297,7 @@ Public Class frmWhitelistAdd
 
                                 fieldcounter += 1
                             ElseIf upToSomeLine.StartsWith("X-Originally-To:", StringComparison.CurrentCultureIgnoreCase) AndAlso upToSomeLine.Length > 17 Then
-                                fieldvalues(8) = CStr(Trim(upToSomeLine.Substring(17)))
+                                fieldvalues(8) = Trim(upToSomeLine.Substring(17))
 
                                 upToSomeLine = sr.ReadLine
                                 readcounter += 1
@@ -312,9 +312,9 @@ Public Class frmWhitelistAdd
 
                                 fieldcounter += 1
                             ElseIf upToSomeLine.StartsWith("x-sender:", StringComparison.CurrentCultureIgnoreCase) AndAlso upToSomeLine.Length > 10 Then
-                                fieldvalues(9) = CStr(Trim(upToSomeLine.Substring(10)))
+                                fieldvalues(9) = Trim(upToSomeLine.Substring(10))
                             ElseIf upToSomeLine.StartsWith("x-receiver:", StringComparison.CurrentCultureIgnoreCase) AndAlso upToSomeLine.Length > 12 Then
-                                Dim nextvalue As String = CStr(Trim(upToSomeLine.Substring(12)))
+                                Dim nextvalue As String = Trim(upToSomeLine.Substring(12))
 
                                 If fieldvalues(10).Length < 1 Then fieldvalues(10) = nextvalue Else fieldvalues(10) &= ", " & nextvalue
                             End If
