@@ -22,8 +22,7 @@ Public Class frmDigest
         ' Localized text, the help box and grid headers are filled only when disCulture has a
         ' value. Otherwise rtbHelp stays empty.
         If disCulture.Length > 0 Then
-            Dim frmMe As System.Windows.Forms.Form = Me
-            Call setUIChanges(frmMe)
+            Call setUIChanges(Me)
             fillHelp()
             globDGV()
             Me.Text = "Smart IMF Manager - " & getString("0190")

@@ -139,11 +139,10 @@ Public Class frmOptions
                 sData.AppendLine("Pickup Folder Test: Success")
                 sData.AppendLine(String.Empty)
 
-                Dim pickupPath As String = oSettings.PickupFolderPath
                 ' The parts are not zero-padded, so day 5 at 9:07 gives "smartIMF597.eml". Two
                 ' tests in the same minute write to the same file, and the second overwrites the
                 ' first.
-                Dim newFilepath As String = pickupPath & "\smartIMF" & Now.DayOfYear.ToString & Now.Hour.ToString & Now.Minute.ToString & ".eml"
+                Dim newFilepath As String = oSettings.PickupFolderPath & "\smartIMF" & Now.DayOfYear.ToString & Now.Hour.ToString & Now.Minute.ToString & ".eml"
 
                 Using sw As New System.IO.StreamWriter(newFilepath)
                     sw.Write(sData.ToString())

@@ -63,8 +63,6 @@ Public Class frmWhitelistAdd
     ''' open.
     ''' </summary>
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
-        Dim isOK As Boolean = True
-
         'Save dgv to tables and xml
 
         'Trap for empty rule names
@@ -80,8 +78,7 @@ Public Class frmWhitelistAdd
             Select Case cbxOpenWhitelist.Checked
                 Case False
                     Me.DialogResult = Windows.Forms.DialogResult.Cancel
-                ' isOK is always True here, so this case matches a checked box.
-                Case isOK
+                Case True
                     Me.DialogResult = Windows.Forms.DialogResult.OK
             End Select
         End If
@@ -151,7 +148,6 @@ Public Class frmWhitelistAdd
                 Dim maxReads As Integer = oSettings.MaxReadLines
                 Dim upToSomeLine As String = String.Empty
                 Dim readcounter As Integer = 1
-                Dim found As String = String.Empty
                 Dim fieldcounter As Integer = 0
                 ' Only the first nine fields add to fieldcounter. The loop usually ends at the
                 ' blank line, at end of stream, or after maxReads lines.
