@@ -6,7 +6,7 @@ Public Class frmWhiteList
     ''' </summary>
     Private WLpath As String = appPath & "WhitelistRules.xml"
 
-    Private Sub frmWhiteListDS_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmWhiteList_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Localized texts replace the designer captions only when a display culture is set.
         If disCulture.Length > 0 Then
             setUIChanges(Me)
@@ -114,12 +114,12 @@ Public Class frmWhiteList
         ' The list is seeded only when empty, so field names typed by the user and saved in the
         ' XML are kept.
         If DsWhitelistRules.tblHeaderFields.Count < 1 Then
-            Dim vriter() As String = {"<Any>", "From:", "To:", "Cc:", "Subject:", "Organization:", "Delivered-To:", _
+            Dim fieldNames() As String = {"<Any>", "From:", "To:", "Cc:", "Subject:", "Organization:", "Delivered-To:", _
                             "Received:", "Return-Path:", "Reply-To:", "X-Originally-To:", "x-receiver:", "x-sender:"}
 
-            For Each search In vriter
+            For Each fieldName In fieldNames
                 Dim drField = DsWhitelistRules.tblHeaderFields.NewtblHeaderFieldsRow
-                drField.FieldName = search
+                drField.FieldName = fieldName
                 DsWhitelistRules.tblHeaderFields.Rows.Add(drField)
             Next
         End If
@@ -227,11 +227,11 @@ Public Class frmWhiteList
 
             ' Apostrophes are doubled so the name stays one literal in the Select filter, e.g.
             ' O'Brien becomes 'O''Brien'.
-            Dim csearc = "FieldName = " & "'" & e.FormattedValue.ToString.Replace("'", "''") & "'"
-            Dim newField = CType(DsWhitelistRules.tblHeaderFields.Select(csearc), dsWhitelistRules.tblHeaderFieldsRow())
+            Dim fieldFilter = "FieldName = " & "'" & e.FormattedValue.ToString.Replace("'", "''") & "'"
+            Dim existingFields = CType(DsWhitelistRules.tblHeaderFields.Select(fieldFilter), dsWhitelistRules.tblHeaderFieldsRow())
             ' The combo column only accepts values that exist in tblHeaderFields, so a typed name
             ' is added there before it is written to the cell.
-            If newField.Length <= 0 Then
+            If existingFields.Length <= 0 Then
                 Dim addedField = DsWhitelistRules.tblHeaderFields.NewtblHeaderFieldsRow()
 
                 If e.FormattedValue.ToString.Length > 100 Then
