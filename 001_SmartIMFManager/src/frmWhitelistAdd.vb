@@ -146,7 +146,7 @@ Public Class frmWhitelistAdd
 
             Using sr As New StreamReader(filePath, messageEncoding)
                 Dim maxReads As Integer = oSettings.MaxReadLines
-                Dim upToSomeLine As String = String.Empty
+                Dim headerLine As String = String.Empty
                 Dim readcounter As Integer = 1
                 Dim fieldcounter As Integer = 0
                 ' Only the first nine fields add to fieldcounter. The loop usually ends at the
@@ -156,23 +156,23 @@ Public Class frmWhitelistAdd
 
                 If sr.BaseStream.CanRead = True Then
                     Do
-                        ' After a field's continuation lines, upToSomeLine already holds the next
+                        ' After a field's continuation lines, headerLine already holds the next
                         ' unprocessed line, so it must not be read again.
-                        If skipReadThisTime = False Then upToSomeLine = sr.ReadLine
+                        If skipReadThisTime = False Then headerLine = sr.ReadLine
                         If skipReadThisTime = True Then skipReadThisTime = False
 
-                        If upToSomeLine IsNot Nothing Then
+                        If headerLine IsNot Nothing Then
 
                             ' A blank line ends the header block, so body lines are never matched.
-                            If upToSomeLine = String.Empty Then Exit Do
+                            If headerLine = String.Empty Then Exit Do
 
                             ' Each offset is the prefix length plus one, which skips the colon and
                             ' one space. For example, "From: a@b" (length 9 > 6) gives
                             ' Substring(6) = "a@b".
-                            If upToSomeLine.StartsWith("From:", StringComparison.CurrentCultureIgnoreCase) AndAlso upToSomeLine.Length > 6 Then
-                                fieldvalues(0) = Trim(upToSomeLine.Substring(6))
+                            If headerLine.StartsWith("From:", StringComparison.CurrentCultureIgnoreCase) AndAlso headerLine.Length > 6 Then
+                                fieldvalues(0) = Trim(headerLine.Substring(6))
 
-                                upToSomeLine = sr.ReadLine
+                                headerLine = sr.ReadLine
                                 readcounter += 1
 
                                 skipReadThisTime = True
@@ -180,144 +180,144 @@ Public Class frmWhitelistAdd
                                 ' Lines that start with whitespace (folded headers) or with "=?"
                                 ' (encoded words) are continuations. They are joined without the
                                 ' line break.
-                                Do While upToSomeLine IsNot Nothing AndAlso upToSomeLine.Length > 0 AndAlso (Char.IsWhiteSpace(upToSomeLine, 0) OrElse upToSomeLine.StartsWith("=?"))
-                                    fieldvalues(0) &= upToSomeLine
-                                    upToSomeLine = sr.ReadLine
+                                Do While headerLine IsNot Nothing AndAlso headerLine.Length > 0 AndAlso (Char.IsWhiteSpace(headerLine, 0) OrElse headerLine.StartsWith("=?"))
+                                    fieldvalues(0) &= headerLine
+                                    headerLine = sr.ReadLine
                                     readcounter += 1
                                 Loop
 
                                 fieldcounter += 1
-                            ElseIf upToSomeLine.StartsWith("To:", StringComparison.CurrentCultureIgnoreCase) AndAlso upToSomeLine.Length > 4 Then
-                                fieldvalues(1) = Trim(upToSomeLine.Substring(4))
+                            ElseIf headerLine.StartsWith("To:", StringComparison.CurrentCultureIgnoreCase) AndAlso headerLine.Length > 4 Then
+                                fieldvalues(1) = Trim(headerLine.Substring(4))
 
-                                upToSomeLine = sr.ReadLine
+                                headerLine = sr.ReadLine
                                 readcounter += 1
 
                                 skipReadThisTime = True
 
-                                Do While upToSomeLine IsNot Nothing AndAlso upToSomeLine.Length > 0 AndAlso (Char.IsWhiteSpace(upToSomeLine, 0) OrElse upToSomeLine.StartsWith("=?"))
-                                    fieldvalues(1) &= upToSomeLine
-                                    upToSomeLine = sr.ReadLine
+                                Do While headerLine IsNot Nothing AndAlso headerLine.Length > 0 AndAlso (Char.IsWhiteSpace(headerLine, 0) OrElse headerLine.StartsWith("=?"))
+                                    fieldvalues(1) &= headerLine
+                                    headerLine = sr.ReadLine
                                     readcounter += 1
                                 Loop
 
                                 fieldcounter += 1
-                            ElseIf upToSomeLine.StartsWith("Cc:", StringComparison.CurrentCultureIgnoreCase) AndAlso upToSomeLine.Length > 4 Then
-                                fieldvalues(2) = Trim(upToSomeLine.Substring(4))
+                            ElseIf headerLine.StartsWith("Cc:", StringComparison.CurrentCultureIgnoreCase) AndAlso headerLine.Length > 4 Then
+                                fieldvalues(2) = Trim(headerLine.Substring(4))
 
-                                upToSomeLine = sr.ReadLine
+                                headerLine = sr.ReadLine
                                 readcounter += 1
 
                                 skipReadThisTime = True
 
-                                Do While upToSomeLine IsNot Nothing AndAlso upToSomeLine.Length > 0 AndAlso (Char.IsWhiteSpace(upToSomeLine, 0) OrElse upToSomeLine.StartsWith("=?"))
-                                    fieldvalues(2) &= upToSomeLine
-                                    upToSomeLine = sr.ReadLine
+                                Do While headerLine IsNot Nothing AndAlso headerLine.Length > 0 AndAlso (Char.IsWhiteSpace(headerLine, 0) OrElse headerLine.StartsWith("=?"))
+                                    fieldvalues(2) &= headerLine
+                                    headerLine = sr.ReadLine
                                     readcounter += 1
                                 Loop
 
                                 fieldcounter += 1
-                            ElseIf upToSomeLine.StartsWith("Subject:", StringComparison.CurrentCultureIgnoreCase) AndAlso upToSomeLine.Length > 9 Then
-                                fieldvalues(3) = Trim(upToSomeLine.Substring(9))
+                            ElseIf headerLine.StartsWith("Subject:", StringComparison.CurrentCultureIgnoreCase) AndAlso headerLine.Length > 9 Then
+                                fieldvalues(3) = Trim(headerLine.Substring(9))
 
-                                upToSomeLine = sr.ReadLine
+                                headerLine = sr.ReadLine
                                 readcounter += 1
 
                                 skipReadThisTime = True
 
-                                Do While upToSomeLine IsNot Nothing AndAlso upToSomeLine.Length > 0 AndAlso (Char.IsWhiteSpace(upToSomeLine, 0) OrElse upToSomeLine.StartsWith("=?"))
-                                    fieldvalues(3) &= upToSomeLine
-                                    upToSomeLine = sr.ReadLine
+                                Do While headerLine IsNot Nothing AndAlso headerLine.Length > 0 AndAlso (Char.IsWhiteSpace(headerLine, 0) OrElse headerLine.StartsWith("=?"))
+                                    fieldvalues(3) &= headerLine
+                                    headerLine = sr.ReadLine
                                     readcounter += 1
                                 Loop
 
                                 fieldcounter += 1
-                            ElseIf upToSomeLine.StartsWith("Organization:", StringComparison.CurrentCultureIgnoreCase) AndAlso upToSomeLine.Length > 14 Then
-                                fieldvalues(4) = Trim(upToSomeLine.Substring(14))
+                            ElseIf headerLine.StartsWith("Organization:", StringComparison.CurrentCultureIgnoreCase) AndAlso headerLine.Length > 14 Then
+                                fieldvalues(4) = Trim(headerLine.Substring(14))
 
-                                upToSomeLine = sr.ReadLine
+                                headerLine = sr.ReadLine
                                 readcounter += 1
 
                                 skipReadThisTime = True
 
-                                Do While upToSomeLine IsNot Nothing AndAlso upToSomeLine.Length > 0 AndAlso (Char.IsWhiteSpace(upToSomeLine, 0) OrElse upToSomeLine.StartsWith("=?"))
-                                    fieldvalues(4) &= upToSomeLine
-                                    upToSomeLine = sr.ReadLine
+                                Do While headerLine IsNot Nothing AndAlso headerLine.Length > 0 AndAlso (Char.IsWhiteSpace(headerLine, 0) OrElse headerLine.StartsWith("=?"))
+                                    fieldvalues(4) &= headerLine
+                                    headerLine = sr.ReadLine
                                     readcounter += 1
                                 Loop
 
                                 fieldcounter += 1
-                            ElseIf upToSomeLine.StartsWith("Delivered-To:", StringComparison.CurrentCultureIgnoreCase) AndAlso upToSomeLine.Length > 14 Then
-                                fieldvalues(5) = Trim(upToSomeLine.Substring(14))
+                            ElseIf headerLine.StartsWith("Delivered-To:", StringComparison.CurrentCultureIgnoreCase) AndAlso headerLine.Length > 14 Then
+                                fieldvalues(5) = Trim(headerLine.Substring(14))
 
-                                upToSomeLine = sr.ReadLine
+                                headerLine = sr.ReadLine
                                 readcounter += 1
 
                                 skipReadThisTime = True
 
-                                Do While upToSomeLine IsNot Nothing AndAlso upToSomeLine.Length > 0 AndAlso (Char.IsWhiteSpace(upToSomeLine, 0) OrElse upToSomeLine.StartsWith("=?"))
-                                    fieldvalues(5) &= upToSomeLine
-                                    upToSomeLine = sr.ReadLine
+                                Do While headerLine IsNot Nothing AndAlso headerLine.Length > 0 AndAlso (Char.IsWhiteSpace(headerLine, 0) OrElse headerLine.StartsWith("=?"))
+                                    fieldvalues(5) &= headerLine
+                                    headerLine = sr.ReadLine
                                     readcounter += 1
                                 Loop
 
                                 fieldcounter += 1
-                            ElseIf upToSomeLine.StartsWith("Return-Path:", StringComparison.CurrentCultureIgnoreCase) AndAlso upToSomeLine.Length > 13 Then
-                                fieldvalues(6) = Trim(upToSomeLine.Substring(13))
+                            ElseIf headerLine.StartsWith("Return-Path:", StringComparison.CurrentCultureIgnoreCase) AndAlso headerLine.Length > 13 Then
+                                fieldvalues(6) = Trim(headerLine.Substring(13))
 
-                                upToSomeLine = sr.ReadLine
+                                headerLine = sr.ReadLine
                                 readcounter += 1
 
                                 skipReadThisTime = True
 
-                                Do While upToSomeLine IsNot Nothing AndAlso upToSomeLine.Length > 0 AndAlso (Char.IsWhiteSpace(upToSomeLine, 0) OrElse upToSomeLine.StartsWith("=?"))
-                                    fieldvalues(6) &= upToSomeLine
-                                    upToSomeLine = sr.ReadLine
+                                Do While headerLine IsNot Nothing AndAlso headerLine.Length > 0 AndAlso (Char.IsWhiteSpace(headerLine, 0) OrElse headerLine.StartsWith("=?"))
+                                    fieldvalues(6) &= headerLine
+                                    headerLine = sr.ReadLine
                                     readcounter += 1
                                 Loop
 
                                 fieldcounter += 1
-                            ElseIf upToSomeLine.StartsWith("Reply-To:", StringComparison.CurrentCultureIgnoreCase) AndAlso upToSomeLine.Length > 10 Then
-                                fieldvalues(7) = Trim(upToSomeLine.Substring(10))
+                            ElseIf headerLine.StartsWith("Reply-To:", StringComparison.CurrentCultureIgnoreCase) AndAlso headerLine.Length > 10 Then
+                                fieldvalues(7) = Trim(headerLine.Substring(10))
 
-                                upToSomeLine = sr.ReadLine
+                                headerLine = sr.ReadLine
                                 readcounter += 1
 
                                 skipReadThisTime = True
 
-                                Do While upToSomeLine IsNot Nothing AndAlso upToSomeLine.Length > 0 AndAlso (Char.IsWhiteSpace(upToSomeLine, 0) OrElse upToSomeLine.StartsWith("=?"))
-                                    fieldvalues(7) &= upToSomeLine
-                                    upToSomeLine = sr.ReadLine
+                                Do While headerLine IsNot Nothing AndAlso headerLine.Length > 0 AndAlso (Char.IsWhiteSpace(headerLine, 0) OrElse headerLine.StartsWith("=?"))
+                                    fieldvalues(7) &= headerLine
+                                    headerLine = sr.ReadLine
                                     readcounter += 1
                                 Loop
 
                                 fieldcounter += 1
-                            ElseIf upToSomeLine.StartsWith("X-Originally-To:", StringComparison.CurrentCultureIgnoreCase) AndAlso upToSomeLine.Length > 17 Then
-                                fieldvalues(8) = Trim(upToSomeLine.Substring(17))
+                            ElseIf headerLine.StartsWith("X-Originally-To:", StringComparison.CurrentCultureIgnoreCase) AndAlso headerLine.Length > 17 Then
+                                fieldvalues(8) = Trim(headerLine.Substring(17))
 
-                                upToSomeLine = sr.ReadLine
+                                headerLine = sr.ReadLine
                                 readcounter += 1
 
                                 skipReadThisTime = True
 
-                                Do While upToSomeLine IsNot Nothing AndAlso upToSomeLine.Length > 0 AndAlso (Char.IsWhiteSpace(upToSomeLine, 0) OrElse upToSomeLine.StartsWith("=?"))
-                                    fieldvalues(8) &= upToSomeLine
-                                    upToSomeLine = sr.ReadLine
+                                Do While headerLine IsNot Nothing AndAlso headerLine.Length > 0 AndAlso (Char.IsWhiteSpace(headerLine, 0) OrElse headerLine.StartsWith("=?"))
+                                    fieldvalues(8) &= headerLine
+                                    headerLine = sr.ReadLine
                                     readcounter += 1
                                 Loop
 
                                 fieldcounter += 1
-                            ElseIf upToSomeLine.StartsWith("x-sender:", StringComparison.CurrentCultureIgnoreCase) AndAlso upToSomeLine.Length > 10 Then
-                                fieldvalues(9) = Trim(upToSomeLine.Substring(10))
-                            ElseIf upToSomeLine.StartsWith("x-receiver:", StringComparison.CurrentCultureIgnoreCase) AndAlso upToSomeLine.Length > 12 Then
-                                Dim nextvalue As String = Trim(upToSomeLine.Substring(12))
+                            ElseIf headerLine.StartsWith("x-sender:", StringComparison.CurrentCultureIgnoreCase) AndAlso headerLine.Length > 10 Then
+                                fieldvalues(9) = Trim(headerLine.Substring(10))
+                            ElseIf headerLine.StartsWith("x-receiver:", StringComparison.CurrentCultureIgnoreCase) AndAlso headerLine.Length > 12 Then
+                                Dim nextvalue As String = Trim(headerLine.Substring(12))
 
                                 If fieldvalues(10).Length < 1 Then fieldvalues(10) = nextvalue Else fieldvalues(10) &= ", " & nextvalue
                             End If
 
                             readcounter += 1
                         End If
-                    Loop Until fieldcounter >= fieldsToGet Or upToSomeLine Is Nothing Or readcounter >= maxReads
+                    Loop Until fieldcounter >= fieldsToGet Or headerLine Is Nothing Or readcounter >= maxReads
                 End If 'can read
 
             End Using 'sr stream reader
@@ -387,11 +387,11 @@ Public Class frmWhitelistAdd
                 Dim strFilter As String = "r_Name = '" & EscapeApostrophe(ruleName) & "'"
 
                 'Trap for duplicate rule names
-                Dim ruleLines() As dsWhitelistRules.tblRulesRow
+                Dim sameNameRules() As dsWhitelistRules.tblRulesRow
                 ' CurrentRows leaves deleted rows out of the duplicate check.
-                ruleLines = DirectCast(.tblRules.Select(strFilter, "", DataViewRowState.CurrentRows), dsWhitelistRules.tblRulesRow())
+                sameNameRules = DirectCast(.tblRules.Select(strFilter, "", DataViewRowState.CurrentRows), dsWhitelistRules.tblRulesRow())
 
-                If ruleLines.Length > 0 Then
+                If sameNameRules.Length > 0 Then
                     MsgBox(getString("0165"))
                     txtRuleName.Focus()
                     Return False
