@@ -31,23 +31,23 @@ Public Class frmADsearch
 
     Private Sub cmdSelect_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdSelectNone.Click, cmdSelectAll.Click
         Try
-            Dim SelectType As Boolean = False
+            Dim enable As Boolean = False
             ' Index 10 is the type letter in a filter shaped like "u_Type = 'U'", so every filter
             ' set on TblADListBS must keep exactly that shape. An empty filter throws here and
             ' ends in the message box.
             Dim typeSearch As String = TblADListBS.Filter.Substring(10, 1)
             Select Case CType(sender, Button).Name
                 Case "cmdSelectAll"
-                    SelectType = True
+                    enable = True
                 Case "cmdSelectNone"
-                    SelectType = False
+                    enable = False
             End Select
             For Each row As dsSpamDigest.tblADListRow In DsSpamDigest.tblADList
                 ' Addresses already subscribed are never toggled. The list is matched in
                 ' lowercase, so its entries must be lowercase.
                 If Not (_selectedList.Contains(row.u_Email.ToLower())) Then
                     If row.u_Type = typeSearch Then
-                        row.u_Enabled = SelectType
+                        row.u_Enabled = enable
                         row.EndEdit()
                     End If
                 End If
@@ -127,26 +127,26 @@ Public Class frmADsearch
                     Search.PageSize = 500
                     Dim proxyArray() As String
                     Dim proxyDom As New List(Of String)
-                    Using userLIst As System.DirectoryServices.SearchResultCollection = Search.FindAll()
+                    Using results As System.DirectoryServices.SearchResultCollection = Search.FindAll()
 
-                        For Each userName As SearchResult In userLIst
-                            Dim userN As String = userName.GetDirectoryEntry.Properties("cn").Value.ToString
+                        For Each result As SearchResult In results
+                            Dim userN As String = result.GetDirectoryEntry.Properties("cn").Value.ToString
                             Try
-                                For Each proxyAdd As String In userName.GetDirectoryEntry.Properties("proxyAddresses")
+                                For Each proxyAdd As String In result.GetDirectoryEntry.Properties("proxyAddresses")
 
                                     ' The prefix test ignores case, so both the primary "SMTP:"
                                     ' and secondary "smtp:" addresses become rows. Each address
                                     ' gets its own row with the same name.
                                     If proxyAdd.ToLower.StartsWith("smtp:") AndAlso proxyAdd.Length > 6 Then
-                                        Dim type As String = userName.GetDirectoryEntry.Properties("objectCategory").Value.ToString
+                                        Dim category As String = result.GetDirectoryEntry.Properties("objectCategory").Value.ToString
                                         Dim itemType As String = ""
                                         ' A category matching none of these leaves the type empty,
                                         ' so that row appears under no filter.
-                                        If type.Contains("CN=Group") Then
+                                        If category.Contains("CN=Group") Then
                                             itemType = "G"
-                                        ElseIf type.Contains("CN=ms-Exch-Public-Folder") Then
+                                        ElseIf category.Contains("CN=ms-Exch-Public-Folder") Then
                                             itemType = "F"
-                                        ElseIf type.Contains("CN=Person") Then
+                                        ElseIf category.Contains("CN=Person") Then
                                             itemType = "U"
                                         End If
                                         ' An address without "@" throws here, which drops the
