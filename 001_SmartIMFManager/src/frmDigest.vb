@@ -484,27 +484,27 @@ Public Class frmDigest
                                         ' entries. "smtp:" is 5 characters, so a length above 6
                                         ' needs at least two characters after the prefix.
                                         If ma.ToLower.StartsWith("smtp:") AndAlso ma.Length > 6 Then
-                                            Dim en As String = SR.GetDirectoryEntry.Properties("objectCategory").Value.ToString
-                                            Dim et As String = String.Empty
+                                            Dim category As String = SR.GetDirectoryEntry.Properties("objectCategory").Value.ToString
+                                            Dim itemType As String = String.Empty
                                             ' objectCategory holds a distinguished name, so only
                                             ' its CN part is tested. An object matching none of
                                             ' the three keeps an empty type.
-                                            If en.Contains("CN=Group") Then
-                                                et = "G"
-                                            ElseIf en.Contains("CN=ms-Exch-Public-Folder") Then
-                                                et = "F"
-                                            ElseIf en.Contains("CN=Person") Then
-                                                et = "U"
+                                            If category.Contains("CN=Group") Then
+                                                itemType = "G"
+                                            ElseIf category.Contains("CN=ms-Exch-Public-Folder") Then
+                                                itemType = "F"
+                                            ElseIf category.Contains("CN=Person") Then
+                                                itemType = "U"
                                             End If
 
-                                            ' An address without "@" makes em(1) throw. The inner
+                                            ' An address without "@" makes addressParts(1) throw. The inner
                                             ' Catch then skips the rest of that object's
                                             ' addresses, and the other objects still load.
-                                            Dim em() As String = ma.Substring(5).Split("@"c)
+                                            Dim addressParts() As String = ma.Substring(5).Split("@"c)
 
-                                            If Not domains.Contains(em(1).ToLower) AndAlso _
-                                                Not excludedDomains.Contains(em(1).ToLower) Then
-                                                domains.Add(em(1).ToLower)
+                                            If Not domains.Contains(addressParts(1).ToLower) AndAlso _
+                                                Not excludedDomains.Contains(addressParts(1).ToLower) Then
+                                                domains.Add(addressParts(1).ToLower)
                                             End If
 
                                             ' One row per SMTP address, so an object with several
@@ -512,14 +512,14 @@ Public Class frmDigest
                                             Dim r = DsSpamDigest.tblADList.NewtblADListRow
                                             r.u_Name = cn
                                             r.u_Email = ma.Substring(5).ToLower
-                                            r.u_Type = et
-                                            r.u_Domain = em(1).ToLower
+                                            r.u_Type = itemType
+                                            r.u_Domain = addressParts(1).ToLower
                                             r.u_Hide = False
 
                                             'set to true if domain is excluded
-                                            If excludedDomains.Contains(em(1).ToLower) Then
+                                            If excludedDomains.Contains(addressParts(1).ToLower) Then
                                                 r.u_Hide = True
-                                            ElseIf Not iUserPrefNonUser = True AndAlso et = "F" Then
+                                            ElseIf Not iUserPrefNonUser = True AndAlso itemType = "F" Then
                                                 r.u_Hide = True
                                             Else
                                                 'set to true if address is excluded
@@ -653,15 +653,15 @@ Public Class frmDigest
 
     Private Sub fillAltRecipCombo()
         Try
-            Dim dr As New List(Of String)
+            Dim names As New List(Of String)
 
             For Each r As dsSpamDigest.tblADListRow In DsSpamDigest.tblADList
                 ' Names are trimmed and de-duplicated, because one object with several addresses
                 ' gives several rows.
-                If r.u_Hide = False AndAlso dr.Contains(r.u_Name.Trim) = False Then dr.Add(r.u_Name.Trim)
+                If r.u_Hide = False AndAlso names.Contains(r.u_Name.Trim) = False Then names.Add(r.u_Name.Trim)
             Next
 
-            cboRecipients.DataSource = dr
+            cboRecipients.DataSource = names
         Catch ex As Exception
             MsgBox(ex.ToString)
         End Try
@@ -711,18 +711,18 @@ Public Class frmDigest
             ' With an empty combo there are no visible names, so there is nothing to add.
             If cboRecipients.Text.Trim.Length < 1 Then Exit Sub
 
-            Dim r As New List(Of String)
+            Dim names As New List(Of String)
             For Each ru As dsSpamDigest.tblADListRow In DsSpamDigest.tblADList
-                If ru.u_Hide = False AndAlso r.Contains(ru.u_Name.Trim) = False Then
-                    r.Add(ru.u_Name.Trim)
+                If ru.u_Hide = False AndAlso names.Contains(ru.u_Name.Trim) = False Then
+                    names.Add(ru.u_Name.Trim)
                 End If
             Next
 
-            For Each i As String In r
-                Dim r2 = DsSpamDigest.tblDigestRecipients.Select("a_Name = '" & EscapeApostrophe(i.Trim) & "'")
+            For Each userName As String In names
+                Dim r2 = DsSpamDigest.tblDigestRecipients.Select("a_Name = '" & EscapeApostrophe(userName.Trim) & "'")
                 If r2.Length < 1 Then
                     Dim r3 = DsSpamDigest.tblDigestRecipients.NewtblDigestRecipientsRow
-                    r3.a_Name = i
+                    r3.a_Name = userName
                     DsSpamDigest.tblDigestRecipients.AddtblDigestRecipientsRow(r3)
                 End If
             Next
