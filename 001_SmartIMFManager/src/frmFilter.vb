@@ -20,8 +20,8 @@ Public Class frmFilter
         Try
 
             ' gather list of mail addresses for cboUsers
-            Using userEntry As New DirectoryServices.DirectoryEntry()
-                Using search As New DirectoryServices.DirectorySearcher(userEntry)
+            Using domainEntry As New DirectoryServices.DirectoryEntry()
+                Using search As New DirectoryServices.DirectorySearcher(domainEntry)
                     search.SearchScope = DirectoryServices.SearchScope.Subtree
 
                     ' This matches objects with a mail nickname that are either users with a
