@@ -496,8 +496,8 @@ Public NotInheritable Class clsDigest
         Try
             Dim sgened(1) As String    '0) html, 1) text
 
-            sgened(0) = My.Resources.SD_HTML_BODY.ToString
-            sgened(1) = My.Resources.SD_TEXT_BODY.ToString
+            sgened(0) = My.Resources.SD_HTML_BODY
+            sgened(1) = My.Resources.SD_TEXT_BODY
             sgened(0) = sgened(0).Replace("%%_USERNAME_%%", username)
             sgened(1) = sgened(1).Replace("%%_USERNAME_%%", username)
 
@@ -633,8 +633,8 @@ Public NotInheritable Class clsDigest
                 RecipsDT = CType(DS.tblDigestData.Select("d_Name ='" & userFilter & "' AND d_Recipient = '" & rcptFilter & "'", "d_EMLscl"), dsSpamDigest.tblDigestDataRow())
 
                 For Each drr In RecipsDT
-                    sMSGtotSTR = My.Resources.SD_HTML_ROW.ToString
-                    sMSGtotTXT = My.Resources.SD_TEXT_ROW.ToString
+                    sMSGtotSTR = My.Resources.SD_HTML_ROW
+                    sMSGtotTXT = My.Resources.SD_TEXT_ROW
 
                     'alternate the row color
                     If alternateRowColor Then
@@ -732,7 +732,7 @@ Public NotInheritable Class clsDigest
                 sectionText = vbCrLf & vbCrLf & dashLine & vbCrLf & getString("0273") & " " & rcpt.Trim.ToLower & " (" & rowCount.ToString & ") " & recentLink & vbCrLf & dashLine & vbCrLf & vbCrLf
 
                 'create the html section
-                sSectionHTML = My.Resources.SD_HTML_SECTION.ToString
+                sSectionHTML = My.Resources.SD_HTML_SECTION
                 recentLink = String.Empty
                 If gSettings.ShowLink = "Full" Then
                     ' The recent-messages link appears in section titles only in "Full" mode. In

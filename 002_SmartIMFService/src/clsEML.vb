@@ -35,7 +35,7 @@ Public NotInheritable Class clsWhitelist
                 ruleNumber += 1
                 statusReportBuilder &= ControlChars.CrLf & "Rule " & ruleNumber.ToString & " (" & rule(0).testName & ")" & ControlChars.CrLf
                 For Each testPair As testPairStruc In rule
-                    statusReportBuilder &= "Test [ " & testPair.field.ToString & " " & testPair.value.ToString & " ]" & ControlChars.CrLf
+                    statusReportBuilder &= "Test [ " & testPair.field & " " & testPair.value & " ]" & ControlChars.CrLf
                     If Not withAnyX Then
                         If testPair.field.ToLower = "<any>" Then
                             maxReadLines = oSettings.MaxReadLinesAny
@@ -137,11 +137,11 @@ Public NotInheritable Class clsWhitelist
                                         allowableHeader = False
                                         For Each whtlst As List(Of testPairStruc) In whitelist
                                             For Each rule In whtlst
-                                                If rule.field.ToString.Trim = "<any>" Then
+                                                If rule.field.Trim = "<any>" Then
                                                     headerData.Add(fileLine.Trim.ToLower) 'add to struct
                                                     allowableHeader = True
                                                     Exit For
-                                                ElseIf fileLine.StartsWith(rule.field.ToString.Trim, StringComparison.CurrentCultureIgnoreCase) OrElse fileLine.StartsWith("Subject:", StringComparison.CurrentCultureIgnoreCase) Then
+                                                ElseIf fileLine.StartsWith(rule.field.Trim, StringComparison.CurrentCultureIgnoreCase) OrElse fileLine.StartsWith("Subject:", StringComparison.CurrentCultureIgnoreCase) Then
                                                     headerData.Add(fileLine.Trim.ToLower) 'add to struct
                                                     allowableHeader = True
                                                     Exit For
@@ -189,14 +189,14 @@ evalEnd:
                     For Each rule As testPairStruc In whtlst
                         '------------------------ OR Test ----------------------------------
 
-                        If rule.value.ToString.Contains("||") Then
+                        If rule.value.Contains("||") Then
                             Dim orTestPositive As Boolean = False
                             Dim orStringReplaced As String = String.Empty
                             If rule.value.StartsWith("!=") Then
                                 orStringReplaced = rule.value.Substring(2).Replace("||", "|")
                                 orTestPositive = True
                             Else
-                                orStringReplaced = rule.value.ToString.Replace("||", "|")
+                                orStringReplaced = rule.value.Replace("||", "|")
                             End If
                             Dim orStringArray() As String = orStringReplaced.Split(CChar("|"))
                             Dim passTest As Boolean = False
@@ -209,18 +209,18 @@ evalEnd:
                                         If checkString.Trim.Length > 0 Then
                                             If orTestPositive = False Then 'positive test (rule|part2|part3)
                                                 If actString.ToLower.Contains(checkString.ToLower.Trim) Then
-                                                    If actString.StartsWith(rule.field.ToString.Trim, StringComparison.CurrentCultureIgnoreCase) OrElse rule.field.ToLower = "<any>" Then
+                                                    If actString.StartsWith(rule.field.Trim, StringComparison.CurrentCultureIgnoreCase) OrElse rule.field.ToLower = "<any>" Then
                                                         matchItemCount += 1
-                                                        statusList &= "FIELD: [ " & rule.field.ToString & " ]  " & "VALUE: [ " & rule.value.ToString & " ]" & ControlChars.CrLf & "PASS: [ " & actString & " ]" & ControlChars.CrLf
+                                                        statusList &= "FIELD: [ " & rule.field & " ]  " & "VALUE: [ " & rule.value & " ]" & ControlChars.CrLf & "PASS: [ " & actString & " ]" & ControlChars.CrLf
                                                         passTest = True
                                                         Exit For
                                                     End If
                                                 End If
                                             Else 'Negative test (!=rule|part2|part3)
                                                 If somethingHit AndAlso Not actString.ToLower.Contains(checkString.ToLower.Trim) Then 'field did not include optional value
-                                                    If actString.StartsWith(rule.field.ToString.Trim, StringComparison.CurrentCultureIgnoreCase) OrElse rule.field.ToLower = "<any>" Then
+                                                    If actString.StartsWith(rule.field.Trim, StringComparison.CurrentCultureIgnoreCase) OrElse rule.field.ToLower = "<any>" Then
                                                         matchItemCount += 1
-                                                        statusList &= "FIELD: [ " & rule.field.ToString & " ]  " & "VALUE: [ " & rule.value.ToString & " ]" & ControlChars.CrLf & "PASS: [ " & actString & " ]" & ControlChars.CrLf
+                                                        statusList &= "FIELD: [ " & rule.field & " ]  " & "VALUE: [ " & rule.value & " ]" & ControlChars.CrLf & "PASS: [ " & actString & " ]" & ControlChars.CrLf
                                                         passTest = True
                                                         Exit For
                                                     End If
@@ -246,18 +246,18 @@ evalEnd:
                                 End If
                                 If Not rule.value.StartsWith("!=") Then
                                     If actString.ToLower.Contains(rule.value.ToLower.Trim) Then
-                                        If actString.StartsWith(rule.field.ToString.Trim, StringComparison.CurrentCultureIgnoreCase) OrElse rule.field.ToLower = "<any>" Then
+                                        If actString.StartsWith(rule.field.Trim, StringComparison.CurrentCultureIgnoreCase) OrElse rule.field.ToLower = "<any>" Then
                                             If Not testPassed Then matchItemCount += 1
                                             testPassed = True
-                                            statusList &= "FIELD: [ " & rule.field.ToString & " ]  " & "VALUE: [ " & rule.value.ToString & " ]" & ControlChars.CrLf & "PASS: [ " & actString & " ]" & ControlChars.CrLf
+                                            statusList &= "FIELD: [ " & rule.field & " ]  " & "VALUE: [ " & rule.value & " ]" & ControlChars.CrLf & "PASS: [ " & actString & " ]" & ControlChars.CrLf
                                         End If
                                     End If
                                 Else
                                     If somethingHit AndAlso Not actString.ToLower.Contains(rule.value.Substring(2).ToLower.Trim) Then 'field did not include optional value
-                                        If actString.StartsWith(rule.field.ToString.Trim, StringComparison.CurrentCultureIgnoreCase) OrElse rule.field.ToLower = "<any>" Then
+                                        If actString.StartsWith(rule.field.Trim, StringComparison.CurrentCultureIgnoreCase) OrElse rule.field.ToLower = "<any>" Then
                                             If Not testPassed Then matchItemCount += 1
                                             testPassed = True
-                                            statusList &= "FIELD: [ " & rule.field.ToString & " ]  " & "VALUE: [ " & rule.value.ToString & " ]" & ControlChars.CrLf & "PASS: [ " & actString & " ]" & ControlChars.CrLf
+                                            statusList &= "FIELD: [ " & rule.field & " ]  " & "VALUE: [ " & rule.value & " ]" & ControlChars.CrLf & "PASS: [ " & actString & " ]" & ControlChars.CrLf
                                         End If
                                     End If
                                 End If
@@ -349,7 +349,7 @@ evalEnd:
                     Dim emlFiles() As FileInfo = archiveDir.GetFiles("*.EML", SearchOption.TopDirectoryOnly)
 
                     For Each emlFile As FileInfo In emlFiles
-                        emlQ.Enqueue(emlFile.Name.ToString)
+                        emlQ.Enqueue(emlFile.Name)
                     Next
                 Else
                     emlQ.Clear()

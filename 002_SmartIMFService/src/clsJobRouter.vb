@@ -459,7 +459,7 @@ Public NotInheritable Class clsJobRouter
         If Not hrsList Is Nothing AndAlso hrsList.Count > 0 Then
             ' Entries must be four-digit hours with "00" minutes, e.g. 9 a.m. is matched only by
             ' "0900"; "900", "0930" or " 0900" never match.
-            If hrsList.Contains(Format(Now.Hour, "00").ToString & "00") Then
+            If hrsList.Contains(Format(Now.Hour, "00") & "00") Then
                 Return True
             End If
         End If

@@ -46,7 +46,7 @@ Public NotInheritable Class clsRulesLoad
 
                             If Not disabled Then
                                 If doWork.StatusReport Then
-                                    statusReport.rulesList.Add(vbCrLf & "RULE [ " & row.r_Name.ToString & " ]")
+                                    statusReport.rulesList.Add(vbCrLf & "RULE [ " & row.r_Name & " ]")
                                 End If
 
                                 Dim testFields As New List(Of testPairStruc)
@@ -64,7 +64,7 @@ Public NotInheritable Class clsRulesLoad
                                     If Not disabled Then
                                         If Not String.IsNullOrEmpty(rulerow.l_Field) AndAlso Not String.IsNullOrEmpty(rulerow.l_SearchValue) Then
                                             Dim rp As testPairStruc = Nothing
-                                            rp.testName = row.r_Name.ToString
+                                            rp.testName = row.r_Name
                                             ' Fields and values are stored in lower case, so
                                             ' matching against them must compare in lower case
                                             ' too.

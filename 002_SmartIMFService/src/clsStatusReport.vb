@@ -71,7 +71,7 @@ Public NotInheritable Class clsStatusReport
             End If
 
             ' use the embedded resource for the HTML doc
-            mailStr = My.Resources.SR_HTML.ToString
+            mailStr = My.Resources.SR_HTML
 
             ' Each Replace changes every occurrence, and a placeholder missing from the template
             ' is simply skipped.
