@@ -25,9 +25,9 @@ Public NotInheritable Class clsStatusReport
             Dim mailStr As String = String.Empty
             Dim sb As New StringBuilder
             Dim rules As String = String.Empty
-            Dim rulesHtml As String = String.Empty
+            Dim rulesText As String = String.Empty
             Dim matches As String = String.Empty
-            Dim matchesHtml As String = String.Empty
+            Dim matchesText As String = String.Empty
             Dim setup As String = String.Empty
             Dim setupText As String = String.Empty
             Dim recip As String = String.Empty
@@ -99,13 +99,13 @@ Public NotInheritable Class clsStatusReport
 
             If statusReport.rulesList.Count < 1 Then
                 rules = getString("0295")
-                rulesHtml = rules
+                rulesText = rules
             Else
                 For Each a As String In statusReport.rulesList
                     ' Each rule ends with CRLF, so the plain joined text keeps one rule per line.
                     rules = rules & a & vbCrLf
                 Next
-                rulesHtml = rules
+                rulesText = rules
 
                 ' Angle brackets are escaped before the tags below are inserted. Reversing the
                 ' order would escape the inserted tags too, so they would show as text.
@@ -133,9 +133,9 @@ Public NotInheritable Class clsStatusReport
                 matches = getString("0296")
             End If
 
-            ' This copy is taken before escaping and tag insertion, so matchesHtml holds the
+            ' This copy is taken before escaping and tag insertion, so matchesText holds the
             ' unformatted text that the plain-text body uses near the end.
-            matchesHtml = matches
+            matchesText = matches
 
             matches = matches.Replace("<", "&lt;")
             matches = matches.Replace(">", "&gt;")
@@ -362,31 +362,31 @@ Public NotInheritable Class clsStatusReport
 
             ' determine if we have a banner logo available.
             Dim logoAvailable As Boolean = False
-            Dim logoAlternateView As LinkedResource = Nothing
+            Dim logoResource As LinkedResource = Nothing
 
             ' The order of precedence is userlogo.jpg, then userlogo.gif. bannerlogo.jpg is used
             ' only when neither user logo exists.
             If File.Exists(appPath & "\userlogo.jpg") OrElse File.Exists(appPath & "\userlogo.gif") Then
                 If File.Exists(appPath & "\userlogo.jpg") Then
                     logoAvailable = True
-                    logoAlternateView = New LinkedResource(appPath & "\userlogo.jpg", "image/jpeg")
+                    logoResource = New LinkedResource(appPath & "\userlogo.jpg", "image/jpeg")
                     ' This must equal the cid in the img tag inserted for %%_LOGO_%%, or the logo
                     ' shows as a broken image.
-                    logoAlternateView.ContentId = "bannerLogo"
-                    logoAlternateView.TransferEncoding = Net.Mime.TransferEncoding.Base64
+                    logoResource.ContentId = "bannerLogo"
+                    logoResource.TransferEncoding = Net.Mime.TransferEncoding.Base64
                 End If
 
                 If Not logoAvailable AndAlso File.Exists(appPath & "\userlogo.gif") Then
                     logoAvailable = True
-                    logoAlternateView = New LinkedResource(appPath & "\userlogo.gif", "image/gif")
-                    logoAlternateView.ContentId = "bannerLogo"
-                    logoAlternateView.TransferEncoding = Net.Mime.TransferEncoding.Base64
+                    logoResource = New LinkedResource(appPath & "\userlogo.gif", "image/gif")
+                    logoResource.ContentId = "bannerLogo"
+                    logoResource.TransferEncoding = Net.Mime.TransferEncoding.Base64
                 End If
             ElseIf File.Exists(appPath & "\bannerlogo.jpg") Then
                 logoAvailable = True
-                logoAlternateView = New LinkedResource(appPath & "\bannerlogo.jpg", "image/jpeg")
-                logoAlternateView.ContentId = "bannerLogo"
-                logoAlternateView.TransferEncoding = Net.Mime.TransferEncoding.Base64
+                logoResource = New LinkedResource(appPath & "\bannerlogo.jpg", "image/jpeg")
+                logoResource.ContentId = "bannerLogo"
+                logoResource.TransferEncoding = Net.Mime.TransferEncoding.Base64
             End If
 
             ' The placeholder is replaced in both branches, so it never appears in the sent HTML.
@@ -419,12 +419,12 @@ Public NotInheritable Class clsStatusReport
                 .AppendLine(String.Empty)
                 .AppendLine(getString("0241"))
                 .AppendLine("--------------------------------------------------")
-                .AppendLine(rulesHtml)
+                .AppendLine(rulesText)
                 .AppendLine(String.Empty)
                 .AppendLine(getString("0290"))
                 .AppendLine("--------------------------------------------------")
                 .AppendLine(String.Empty)
-                .AppendLine(matchesHtml)
+                .AppendLine(matchesText)
                 .AppendLine(String.Empty)
                 .AppendLine(getString("0291"))
                 .AppendLine("--------------------------------------------------")
@@ -456,7 +456,7 @@ Public NotInheritable Class clsStatusReport
 
             ' The logo is attached to the HTML view so it travels in the same related part as the
             ' markup that references it.
-            If logoAvailable Then htmlView.LinkedResources.Add(logoAlternateView)
+            If logoAvailable Then htmlView.LinkedResources.Add(logoResource)
             message.AlternateViews.Add(htmlView)
 
             message.BodyEncoding = Encoding.UTF8
