@@ -22,7 +22,7 @@ Public NotInheritable Class clsImportRules
                 If transFiles.Length > 0 Then
                     ' Only the first label after "@" is checked, so "@gmail.com" is kept out but
                     ' "@mail.gmail.com" (first label "mail") is not.
-                    Dim train As New List(Of String)(New String() {"hotmail", "yahoo", "gmail", "googlemail", "msn", "aol"})
+                    Dim freeMailNames As New List(Of String)(New String() {"hotmail", "yahoo", "gmail", "googlemail", "msn", "aol"})
 
                     For Each transaction As IO.FileInfo In transFiles
                         ' Every file is recorded before it is checked, so skipped entries are also
@@ -36,9 +36,9 @@ Public NotInheritable Class clsImportRules
                         Dim currentAppendParts() As String = currentAppend.Split("|"c)
                         If currentAppendParts.Length < 2 Then Continue For
                         If currentAppendParts(0).StartsWith("@") Then
-                            Dim usernameParts() As String = currentAppendParts(0).Substring(1).Split("."c)
+                            Dim domainParts() As String = currentAppendParts(0).Substring(1).Split("."c)
 
-                            If train.Contains(usernameParts(0).ToLower) Then
+                            If freeMailNames.Contains(domainParts(0).ToLower) Then
                                 'Kept out of whitelist
                                 If oSettings.WritePollEvents Then
                                     postEvent("Whitelist Rule Import", getString("0163") & " " & currentAppendParts(0) & " " & getString("0111"), "info")
@@ -96,24 +96,24 @@ Public NotInheritable Class clsImportRules
                         Dim rulelineRow() As dsWhitelistRules.tblRuleLinesRow = .tblRuleLines.Select("l_Field LIKE '" & escapedParts(1).Trim & ":' AND l_SearchValue LIKE '" & escapedParts(0).Trim.ToLower & "'")
 
                         If rulelineRow.Length < 1 Then
-                            Dim newTemplateName As String
+                            Dim newRuleName As String
 
                             Try
                                 'RULE NAME
-                                newTemplateName = "User Added ("
+                                newRuleName = "User Added ("
                                 ' Long values are cut to 59 characters, so a 70-character value
                                 ' gives "User Added (" plus 59 characters, ") " and the current
                                 ' time.
                                 If crwrParts(0).Trim.Length > 60 Then
-                                    newTemplateName = newTemplateName & crwrParts(0).Trim.ToLower.Substring(0, 59) & ") " & Now.ToString
+                                    newRuleName = newRuleName & crwrParts(0).Trim.ToLower.Substring(0, 59) & ") " & Now.ToString
                                 Else
-                                    newTemplateName = newTemplateName & crwrParts(0).Trim.ToLower & ") " & Now.ToString
+                                    newRuleName = newRuleName & crwrParts(0).Trim.ToLower & ") " & Now.ToString
                                 End If
 
                                 'TblRules RULE insert
                                 Dim rWLrow As dsWhitelistRules.tblRulesRow = .tblRules.NewtblRulesRow
 
-                                rWLrow.r_Name = newTemplateName
+                                rWLrow.r_Name = newRuleName
                                 rWLrow.r_Enabled = True
                                 .tblRules.Rows.Add(rWLrow)
 
