@@ -11,8 +11,8 @@ Public NotInheritable Class clsWhitelist
     Public Event doneWork()
 #End Region
     Public Sub processEML()
-        Dim testData As New System.Diagnostics.Stopwatch()
-        testData.Start()
+        Dim runTimer As New System.Diagnostics.Stopwatch()
+        runTimer.Start()
 
         If forceEnqueue Then
             loadQ()
@@ -26,7 +26,7 @@ Public NotInheritable Class clsWhitelist
         Dim maxReadLines As Integer = oSettings.MaxReadLines
         Dim releaseMsg As Boolean = False
         Dim messagesReleased As Integer = 0
-        Dim releaseMsgID As String = String.Empty
+        Dim releaseSubject As String = String.Empty
         Dim ruleNumber As Integer = 0
         Dim msgBypass As Boolean = False
 
@@ -170,21 +170,21 @@ Public NotInheritable Class clsWhitelist
 
 evalEnd:
                 releaseMsg = False
-                releaseMsgID = String.Empty
+                releaseSubject = String.Empty
                 ruleNumber = 0
                 Dim totalItemCount As Integer = 0
                 Dim matchItemCount As Integer = 0
                 Dim statusList As String = String.Empty
-                Dim somethingHit As Boolean
+                Dim severalTests As Boolean
 
                 For Each whtlst As List(Of testPairStruc) In whitelist
                     totalItemCount = whtlst.Count
                     matchItemCount = 0
                     statusList = String.Empty
                     ruleNumber += 1
-                    somethingHit = False
+                    severalTests = False
 
-                    If whtlst.Count > 1 Then somethingHit = True
+                    If whtlst.Count > 1 Then severalTests = True
 
                     For Each rule As testPairStruc In whtlst
                         '------------------------ OR Test ----------------------------------
@@ -202,8 +202,8 @@ evalEnd:
                             Dim passTest As Boolean = False
                             For Each actString In headerData 'actString is the current line in the EML file
                                 Try
-                                    If releaseMsgID.Length = 0 AndAlso actString.StartsWith("Subject:", StringComparison.CurrentCultureIgnoreCase) Then
-                                        releaseMsgID = actString.Substring(8)
+                                    If releaseSubject.Length = 0 AndAlso actString.StartsWith("Subject:", StringComparison.CurrentCultureIgnoreCase) Then
+                                        releaseSubject = actString.Substring(8)
                                     End If
                                     For Each checkString In orStringArray  'checkString is each part of the rule (rule|part2|part3)
                                         If checkString.Trim.Length > 0 Then
@@ -217,7 +217,7 @@ evalEnd:
                                                     End If
                                                 End If
                                             Else 'Negative test (!=rule|part2|part3)
-                                                If somethingHit AndAlso Not actString.ToLower.Contains(checkString.ToLower.Trim) Then 'field did not include optional value
+                                                If severalTests AndAlso Not actString.ToLower.Contains(checkString.ToLower.Trim) Then 'field did not include optional value
                                                     If actString.StartsWith(rule.field.Trim, StringComparison.CurrentCultureIgnoreCase) OrElse rule.field.ToLower = "<any>" Then
                                                         matchItemCount += 1
                                                         statusList &= "FIELD: [ " & rule.field & " ]  " & "VALUE: [ " & rule.value & " ]" & ControlChars.CrLf & "PASS: [ " & actString & " ]" & ControlChars.CrLf
@@ -241,8 +241,8 @@ evalEnd:
                         Dim testPassed As Boolean = False 'a test counts once, however many lines pass it
                         For Each actString In headerData
                             Try
-                                If releaseMsgID.Length = 0 AndAlso actString.StartsWith("Subject:", StringComparison.CurrentCultureIgnoreCase) Then
-                                    releaseMsgID = actString.Substring(8)
+                                If releaseSubject.Length = 0 AndAlso actString.StartsWith("Subject:", StringComparison.CurrentCultureIgnoreCase) Then
+                                    releaseSubject = actString.Substring(8)
                                 End If
                                 If Not rule.value.StartsWith("!=") Then
                                     If actString.ToLower.Contains(rule.value.ToLower.Trim) Then
@@ -253,7 +253,7 @@ evalEnd:
                                         End If
                                     End If
                                 Else
-                                    If somethingHit AndAlso Not actString.ToLower.Contains(rule.value.Substring(2).ToLower.Trim) Then 'field did not include optional value
+                                    If severalTests AndAlso Not actString.ToLower.Contains(rule.value.Substring(2).ToLower.Trim) Then 'field did not include optional value
                                         If actString.StartsWith(rule.field.Trim, StringComparison.CurrentCultureIgnoreCase) OrElse rule.field.ToLower = "<any>" Then
                                             If Not testPassed Then matchItemCount += 1
                                             testPassed = True
@@ -267,7 +267,7 @@ evalEnd:
                         Next
                     Next
                     If msgBypass Then msgBypass = False
-                    If releaseMsgID.ToLower.Contains("smartimf") AndAlso matchItemCount < totalItemCount Then
+                    If releaseSubject.ToLower.Contains("smartimf") AndAlso matchItemCount < totalItemCount Then
                         matchItemCount = totalItemCount
                         msgBypass = True
                     End If
@@ -287,9 +287,9 @@ evalEnd:
                     Try
                         releaseMsg = False
                         messagesReleased += 1
-                        statusReportBuilder &= "RELEASE: " & releaseMsgID & " (" & messageID & ")" & ControlChars.CrLf & ControlChars.CrLf
+                        statusReportBuilder &= "RELEASE: " & releaseSubject & " (" & messageID & ")" & ControlChars.CrLf & ControlChars.CrLf
 
-                        statusReport.matchList.Add("RELEASE: " & releaseMsgID & " (" & messageID & ")" & ControlChars.CrLf & ControlChars.CrLf)
+                        statusReport.matchList.Add("RELEASE: " & releaseSubject & " (" & messageID & ")" & ControlChars.CrLf & ControlChars.CrLf)
 
                         ' <<<<< This should be copy,  not move as there's time between exiting and outlook reading the IPC mail box >>>>>>>>>
                         File.Copy(archivePath & messageID, pickupPath & messageID, True)
@@ -305,8 +305,8 @@ evalEnd:
                 messagesChecked += 1
             End While
 
-            Dim searchtime As TimeSpan = testData.Elapsed
-            testData.Stop()
+            Dim searchtime As TimeSpan = runTimer.Elapsed
+            runTimer.Stop()
             Dim totalTimeSeconds As Double = System.Math.Round(searchtime.TotalSeconds, 1)
             Try
                 If oSettings.WriteWhitelistEvents Then
@@ -377,13 +377,13 @@ Public NotInheritable Class clsMsgExpiry
 
             totalItemsDel = 0
             totalItems = 0
-            Dim uBound As Integer = 0
+            Dim archiveCount As Integer = 0
             Dim archiveFull As New DirectoryInfo(localPaths.ArchiveFolderPath)
-            Dim minimumSCLageADJ As Integer = 0
+            Dim minimumSCLRating As Integer = 0
 
             If oSettings.ExpirySCLEnabled Then
                 deleteSCLDate = DateAdd(DateInterval.DayOfYear, -Math.Abs(oSettings.ExpirySCLAgeDAYS), Now)
-                minimumSCLageADJ = oSettings.ExpirySCLRating
+                minimumSCLRating = oSettings.ExpirySCLRating
             End If
 
             If archiveFull.Exists Then
@@ -394,7 +394,7 @@ Public NotInheritable Class clsMsgExpiry
                     End If
                 Next
                 Dim archiveFiles() As FileInfo = archiveFull.GetFiles("*.EML", SearchOption.TopDirectoryOnly)
-                uBound = archiveFiles.GetUpperBound(0) + 1
+                archiveCount = archiveFiles.GetUpperBound(0) + 1
                 For Each fileItem As FileInfo In archiveFiles
                     If oSettings.ExpiryEnabled AndAlso fileItem.LastWriteTime < deleteDate Then
                         File.Delete(fileItem.FullName)
@@ -405,7 +405,7 @@ Public NotInheritable Class clsMsgExpiry
                             SnapCount()
                             Return
                         Else
-                            If oSettings.ExpirySCLEnabled AndAlso fileItem.LastWriteTime < deleteSCLDate AndAlso fileSCL > 0 AndAlso fileSCL >= minimumSCLageADJ Then
+                            If oSettings.ExpirySCLEnabled AndAlso fileItem.LastWriteTime < deleteSCLDate AndAlso fileSCL > 0 AndAlso fileSCL >= minimumSCLRating Then
                                 File.Delete(fileItem.FullName)
                                 totalItemsDel += 1
                             End If
@@ -425,7 +425,7 @@ Public NotInheritable Class clsMsgExpiry
                 postEvent("MsgExpiry.expireMsgs() Processing Time Calculation Error", ex.ToString, "error")
             End Try
 
-            reportText = String.Format(getString("0280") & ControlChars.CrLf & getString("0281"), totalItemsDel.ToString, uBound.ToString, stopTimeSeconds.ToString)
+            reportText = String.Format(getString("0280") & ControlChars.CrLf & getString("0281"), totalItemsDel.ToString, archiveCount.ToString, stopTimeSeconds.ToString)
             If oSettings.WritePollEvents Then postEvent("Message Expiry", reportText, "info")
 
             If doWork.StatusReport Then
