@@ -54,7 +54,7 @@ Public NotInheritable Class clsDigest
 
     'actual routine that does the work of collecting data and send per user summary email messages
     Public Sub sendDigest()
-        Dim sss As New settingStruc    'setting struc object
+        Dim gSettings As New settingStruc    'setting struc object
         Dim relLogo As LinkedResource = Nothing    'logo file embedded into the HTML part of the message
 
         If oSettings.WritePollEvents Then
@@ -75,7 +75,7 @@ Public NotInheritable Class clsDigest
         Dim usrdt() As dsSpamDigest.tblUserListRow
         Dim usrdRow As dsSpamDigest.tblUserListRow
         Dim noRecips As Boolean    'flag to indicate that user name had no digest-able data to report
-        Dim sgened() As String     '0:HTML, 1:PLAIN Text version
+        Dim spamRows() As String     '0:HTML, 1:PLAIN Text version
         Dim tempUser As String
         ' USER Digest messages (single user recipients)  (HTML and PLAINTEXT)
         Dim msgHtml As AlternateView
@@ -91,15 +91,15 @@ Public NotInheritable Class clsDigest
 
         Try
             'fill settings with default values
-            sss.ExpDays = oSettings.ExpiryAgeDAYS
-            sss.ShowSubject = False            'dont show Subject
-            sss.ShowLink = "None"              'don't show View Message URL link
-            sss.FilterSCL = 0                  'don't filter on Spam Confidence level
-            sss.FilterSame = False             'false show all matching recipients even if TO: self
-            sss.CConly = False                 'if true, do NOT prepare individual user digest messages
-            sss.ViewMessagePath = String.Empty    'path to view message ASP page
-            sss.ViewRecentPath = String.Empty  'path to show recent messages ASP page
-            sss.EnableNonUser = False          'if true include public folders as recipients
+            gSettings.ExpDays = oSettings.ExpiryAgeDAYS
+            gSettings.ShowSubject = False            'dont show Subject
+            gSettings.ShowLink = "None"              'don't show View Message URL link
+            gSettings.FilterSCL = 0                  'don't filter on Spam Confidence level
+            gSettings.FilterSame = False             'false show all matching recipients even if TO: self
+            gSettings.CConly = False                 'if true, do NOT prepare individual user digest messages
+            gSettings.ViewMessagePath = String.Empty    'path to view message ASP page
+            gSettings.ViewRecentPath = String.Empty  'path to show recent messages ASP page
+            gSettings.EnableNonUser = False          'if true include public folders as recipients
 
             'create message struc to hold individual messages to send
             msgsCombined = New Generic.List(Of MailMessage)
@@ -133,7 +133,7 @@ Public NotInheritable Class clsDigest
                 End If
 
                 '----------------------------------------
-                ' Fill sss struc of settings from the global settings file
+                ' Fill gSettings struc of settings from the global settings file
                 '----------------------------------------
                 rowGlob = CType(DS.tblGlobal.Rows(0), dsSpamDigest.tblGlobalRow)
                 'disabled notifications
@@ -158,7 +158,7 @@ Public NotInheritable Class clsDigest
                             ' CConly is applied only when the global list has at least one usable
                             ' address. Users can therefore never be left without a digest and no
                             ' combined copy.
-                            sss.CConly = rowGlob.g_UseGlobalOver
+                            gSettings.CConly = rowGlob.g_UseGlobalOver
                         End If
                         If oSettings.WritePollEvents Then
                             postEvent(getString("0299"), rowGlob.g_GlobalEmail.Trim.ToLower, "info")
@@ -173,7 +173,7 @@ Public NotInheritable Class clsDigest
 
                 'show the message SUBJECT for each message in the digest?
                 If Not rowGlob.Isg_ShowSubjectNull Then
-                    sss.ShowSubject = rowGlob.g_ShowSubject
+                    gSettings.ShowSubject = rowGlob.g_ShowSubject
                 End If
 
                 'how to show the message URL hot Link?
@@ -182,13 +182,13 @@ Public NotInheritable Class clsDigest
                     ' falls back to no links.
                     Select Case rowGlob.g_ShowLink.ToLower
                         Case "42"
-                            sss.ShowLink = "Full"
+                            gSettings.ShowLink = "Full"
                         Case "false"
-                            sss.ShowLink = "None"
+                            gSettings.ShowLink = "None"
                         Case "true"
-                            sss.ShowLink = "Single"
+                            gSettings.ShowLink = "Single"
                         Case Else
-                            sss.ShowLink = "None" 'don't add any link
+                            gSettings.ShowLink = "None" 'don't add any link
                     End Select
                 End If
 
@@ -197,25 +197,25 @@ Public NotInheritable Class clsDigest
                     ' A non-numeric value leaves the filter at 0, and anything outside 0 to 9 is
                     ' reset to 0. Zero means no SCL filter.
                     If IsNumeric(rowGlob.g_FilterSCL) Then
-                        sss.FilterSCL = CInt(rowGlob.g_FilterSCL)
+                        gSettings.FilterSCL = CInt(rowGlob.g_FilterSCL)
                     End If
-                    If sss.FilterSCL < 0 OrElse sss.FilterSCL > 9 Then
-                        sss.FilterSCL = 0            'set to none
+                    If gSettings.FilterSCL < 0 OrElse gSettings.FilterSCL > 9 Then
+                        gSettings.FilterSCL = 0            'set to none
                     End If
                 End If
 
                 'filter digest data where TO: is same as From: (self-msgs)
                 If Not rowGlob.Isg_FilterFromSelfNull Then
-                    sss.FilterSame = rowGlob.g_FilterFromSelf
+                    gSettings.FilterSame = rowGlob.g_FilterFromSelf
                 End If
 
                 'include non-users (public folders)
                 If Not rowGlob.Isg_EnableNonUserNull Then
-                    sss.EnableNonUser = rowGlob.g_EnableNonUser
+                    gSettings.EnableNonUser = rowGlob.g_EnableNonUser
                 End If
 
                 ' prepare USER names and their recipient addresses
-                If Not fillUserList(DS, sss.EnableNonUser) Then
+                If Not fillUserList(DS, gSettings.EnableNonUser) Then
                     RaiseEvent doneWork()
                     Exit Sub
                 End If
@@ -249,7 +249,7 @@ Public NotInheritable Class clsDigest
                 End If
 
                 'prepare the digest entries from the archived messages
-                If Not fillDigestData(DS, sss.FilterSCL, sss.FilterSame, currentDigestData) Then
+                If Not fillDigestData(DS, gSettings.FilterSCL, gSettings.FilterSame, currentDigestData) Then
                     ' No digest rows means no mail at all, including the combined copy.
                     If oSettings.WritePollEvents Then
                         postEvent(getString("0190"), getString("0303") & " " & currentDigestData.ToShortDateString & ". " & getString("0304"), "info")
@@ -292,23 +292,23 @@ Public NotInheritable Class clsDigest
                     ' DisplayCulture.
                     If oSettings.LinkOverrideHost.EndsWith("/") Then
                         'user defined host name for generating message URL link
-                        sss.ViewMessagePath = oSettings.LinkOverrideHost & "SmartIMF/default.asp?lang=" & oSettings.DisplayCulture.Substring(0, 2) & "&Message="      'MUST END WITH EQUAL SIGN for start of query string!
-                        sss.ViewRecentPath = oSettings.LinkOverrideHost & "SmartIMF/recent.asp?lang=" & oSettings.DisplayCulture.Substring(0, 2)
+                        gSettings.ViewMessagePath = oSettings.LinkOverrideHost & "SmartIMF/default.asp?lang=" & oSettings.DisplayCulture.Substring(0, 2) & "&Message="      'MUST END WITH EQUAL SIGN for start of query string!
+                        gSettings.ViewRecentPath = oSettings.LinkOverrideHost & "SmartIMF/recent.asp?lang=" & oSettings.DisplayCulture.Substring(0, 2)
                     Else
                         'no trailing slash so we add '/' before page names
-                        sss.ViewMessagePath = oSettings.LinkOverrideHost & "/SmartIMF/default.asp?lang=" & oSettings.DisplayCulture.Substring(0, 2) & "&Message="
-                        sss.ViewRecentPath = oSettings.LinkOverrideHost & "/SmartIMF/recent.asp?lang=" & oSettings.DisplayCulture.Substring(0, 2)
+                        gSettings.ViewMessagePath = oSettings.LinkOverrideHost & "/SmartIMF/default.asp?lang=" & oSettings.DisplayCulture.Substring(0, 2) & "&Message="
+                        gSettings.ViewRecentPath = oSettings.LinkOverrideHost & "/SmartIMF/recent.asp?lang=" & oSettings.DisplayCulture.Substring(0, 2)
                     End If
                 Else
                     'default to generate full URL link to the current machine name
-                    sss.ViewMessagePath = "https://" & System.Environment.MachineName & "/SmartIMF/default.asp?lang=" & oSettings.DisplayCulture.Substring(0, 2) & "&Message="
-                    sss.ViewRecentPath = "https://" & System.Environment.MachineName & "/SmartIMF/recent.asp?lang=" & oSettings.DisplayCulture.Substring(0, 2)
+                    gSettings.ViewMessagePath = "https://" & System.Environment.MachineName & "/SmartIMF/default.asp?lang=" & oSettings.DisplayCulture.Substring(0, 2) & "&Message="
+                    gSettings.ViewRecentPath = "https://" & System.Environment.MachineName & "/SmartIMF/recent.asp?lang=" & oSettings.DisplayCulture.Substring(0, 2)
                 End If
 
                 'buffers for the combined (global recipient) digest - 0:HTML, 1:PLAIN TEXT
-                Dim messageComSig(1) As String
+                Dim combinedRows(1) As String
                 'buffers for a single user's digest - 0:HTML, 1:PLAIN TEXT
-                Dim messageSig(1) As String
+                Dim msgBody(1) As String
 
                 ' tblUserList has one row per address, so names are reduced to a distinct list.
                 ' Sorting by u_Name fixes the order of users in the combined copy.
@@ -331,10 +331,10 @@ Public NotInheritable Class clsDigest
                     ' An empty or Nothing first element means this user has no rows, so neither
                     ' the user digest nor the combined copy gets anything from them. Nothing in
                     ' place of the pair (createSpamRows failed) skips this user alone.
-                    sgened = createSpamRows(DS, tempUser, sss)
-                    If sgened Is Nothing OrElse sgened(0) Is Nothing Then
+                    spamRows = createSpamRows(DS, tempUser, gSettings)
+                    If spamRows Is Nothing OrElse spamRows(0) Is Nothing Then
                         noRecips = True
-                    ElseIf sgened(0).Length < 1 Then
+                    ElseIf spamRows(0).Length < 1 Then
                         noRecips = True
                     End If
 
@@ -343,19 +343,19 @@ Public NotInheritable Class clsDigest
                         If combinedRecipients IsNot Nothing Then
                             ' The combined copy receives every user's sections, even when CConly
                             ' suppresses the individual messages.
-                            messageComSig(0) &= sgened(0)
-                            messageComSig(1) &= sgened(1)
+                            combinedRows(0) &= spamRows(0)
+                            combinedRows(1) &= spamRows(1)
                         End If
 
                         'PREPARE INDIVIDUAL USER DIGEST MESSAGE
-                        If Not sss.CConly Then
-                            messageSig = createMSGbody(tempUser, currentDigestData, sss, hasDigestLogo)
-                            messageSig(0) = messageSig(0).Replace("%%_ENTRY_%%", sgened(0))
-                            messageSig(1) = messageSig(1).Replace("%%_ENTRY_%%", sgened(1))
+                        If Not gSettings.CConly Then
+                            msgBody = createMSGbody(tempUser, currentDigestData, gSettings, hasDigestLogo)
+                            msgBody(0) = msgBody(0).Replace("%%_ENTRY_%%", spamRows(0))
+                            msgBody(1) = msgBody(1).Replace("%%_ENTRY_%%", spamRows(1))
 
-                            msgText = AlternateView.CreateAlternateViewFromString(messageSig(1), System.Text.Encoding.UTF8, "text/plain")
+                            msgText = AlternateView.CreateAlternateViewFromString(msgBody(1), System.Text.Encoding.UTF8, "text/plain")
                             msgText.TransferEncoding = Net.Mime.TransferEncoding.SevenBit
-                            msgHtml = AlternateView.CreateAlternateViewFromString(messageSig(0), System.Text.Encoding.UTF8, "text/html")
+                            msgHtml = AlternateView.CreateAlternateViewFromString(msgBody(0), System.Text.Encoding.UTF8, "text/html")
 
                             If hasDigestLogo Then msgHtml.LinkedResources.Add(relLogo)
 
@@ -369,16 +369,16 @@ Public NotInheritable Class clsDigest
                 Next
 
                 'CREATE THE FINAL GLOBAL RECIPIENT'S DIGEST MESSAGE
-                If combinedRecipients IsNot Nothing AndAlso messageComSig(0).Length > 1 Then
+                If combinedRecipients IsNot Nothing AndAlso combinedRows(0).Length > 1 Then
                     ' The combined copy uses the same template, with a fixed heading string in
                     ' place of a user name.
-                    messageSig = createMSGbody(getString("0332"), currentDigestData, sss, hasDigestLogo)
-                    messageSig(0) = messageSig(0).Replace("%%_ENTRY_%%", messageComSig(0))
-                    messageSig(1) = messageSig(1).Replace("%%_ENTRY_%%", messageComSig(1))
+                    msgBody = createMSGbody(getString("0332"), currentDigestData, gSettings, hasDigestLogo)
+                    msgBody(0) = msgBody(0).Replace("%%_ENTRY_%%", combinedRows(0))
+                    msgBody(1) = msgBody(1).Replace("%%_ENTRY_%%", combinedRows(1))
 
-                    msgComText = AlternateView.CreateAlternateViewFromString(messageSig(1), System.Text.Encoding.UTF8, "text/plain")
+                    msgComText = AlternateView.CreateAlternateViewFromString(msgBody(1), System.Text.Encoding.UTF8, "text/plain")
                     msgComText.TransferEncoding = Net.Mime.TransferEncoding.SevenBit
-                    msgComHtml = AlternateView.CreateAlternateViewFromString(messageSig(0), System.Text.Encoding.UTF8, "text/html")
+                    msgComHtml = AlternateView.CreateAlternateViewFromString(msgBody(0), System.Text.Encoding.UTF8, "text/html")
 
                     If hasDigestLogo Then msgComHtml.LinkedResources.Add(relLogo)
 
@@ -409,11 +409,11 @@ Public NotInheritable Class clsDigest
                     msg &= "From Date/Time: " & currentDigestData.ToString & vbCrLf
                     msg &= "To Date/Time: " & Now.ToString & vbCrLf & vbCrLf
                     msg &= "Notify Digest: " & isNotify.ToString & vbCrLf
-                    msg &= "Show Subject: " & sss.ShowSubject.ToString & vbCrLf
-                    msg &= "Show Msg URL Link: " & sss.ShowLink & vbCrLf
-                    msg &= "Limit to SCL: " & sss.FilterSCL.ToString & vbCrLf
-                    msg &= "Filter Same Sender/Recipient: " & sss.FilterSame.ToString & vbCrLf
-                    msg &= "Enable Public Folder Digest:" & sss.EnableNonUser.ToString & vbCrLf
+                    msg &= "Show Subject: " & gSettings.ShowSubject.ToString & vbCrLf
+                    msg &= "Show Msg URL Link: " & gSettings.ShowLink & vbCrLf
+                    msg &= "Limit to SCL: " & gSettings.FilterSCL.ToString & vbCrLf
+                    msg &= "Filter Same Sender/Recipient: " & gSettings.FilterSame.ToString & vbCrLf
+                    msg &= "Enable Public Folder Digest:" & gSettings.EnableNonUser.ToString & vbCrLf
                     msg &= "Total Users to attempt digest creation: " & totalUsers.ToString & vbCrLf
                     msg &= "Total Messages sent: " & msgsCombined.Count.ToString
                     postEvent("Spam Digest Job", msg, "info")
@@ -494,72 +494,72 @@ Public NotInheritable Class clsDigest
         ' Fills the SD_HTML_BODY and SD_TEXT_BODY templates. %%_ENTRY_%% is left for the caller to
         ' replace with the digest rows. gSettings is only read here. Returns Nothing on error.
         Try
-            Dim sgened(1) As String    '0) html, 1) text
+            Dim body(1) As String    '0) html, 1) text
 
-            sgened(0) = My.Resources.SD_HTML_BODY
-            sgened(1) = My.Resources.SD_TEXT_BODY
-            sgened(0) = sgened(0).Replace("%%_USERNAME_%%", username)
-            sgened(1) = sgened(1).Replace("%%_USERNAME_%%", username)
+            body(0) = My.Resources.SD_HTML_BODY
+            body(1) = My.Resources.SD_TEXT_BODY
+            body(0) = body(0).Replace("%%_USERNAME_%%", username)
+            body(1) = body(1).Replace("%%_USERNAME_%%", username)
 
             'replace ARRIVED and DELETED substitution tokens
             If isNotify Then
-                sgened(0) = sgened(0).Replace("%%_ARRIVED_%%", getString("0309") & " " & getString("0334") & " <strong>" & tDate.ToString & " </strong>")
+                body(0) = body(0).Replace("%%_ARRIVED_%%", getString("0309") & " " & getString("0334") & " <strong>" & tDate.ToString & " </strong>")
                 ' The deletion date is the period start plus ExpDays. A start on day 10 with
                 ' ExpDays 14 shows day 24. Notify jobs show the full start time in HTML but only
                 ' the date in text.
-                sgened(0) = sgened(0).Replace("%%_DELETED_%%", getString("0310") & " <strong>" & DateAdd(DateInterval.Day, CDbl(gSettings.ExpDays), tDate).ToShortDateString() & " </strong>")
+                body(0) = body(0).Replace("%%_DELETED_%%", getString("0310") & " <strong>" & DateAdd(DateInterval.Day, CDbl(gSettings.ExpDays), tDate).ToShortDateString() & " </strong>")
 
                 'TEXT BUFFER
-                sgened(1) = sgened(1).Replace("%%_ARRIVED_%%", getString("0309") & " " & getString("0334") & " " & tDate.ToShortDateString())
-                sgened(1) = sgened(1).Replace("%%_DELETED_%%", getString("0310") & " " & DateAdd(DateInterval.Day, CDbl(gSettings.ExpDays), tDate).ToShortDateString())
+                body(1) = body(1).Replace("%%_ARRIVED_%%", getString("0309") & " " & getString("0334") & " " & tDate.ToShortDateString())
+                body(1) = body(1).Replace("%%_DELETED_%%", getString("0310") & " " & DateAdd(DateInterval.Day, CDbl(gSettings.ExpDays), tDate).ToShortDateString())
             Else
-                sgened(0) = sgened(0).Replace("%%_ARRIVED_%%", getString("0309") + " " + getString("0333") + " <strong>" + tDate.ToShortDateString() + " </strong>")
-                sgened(0) = sgened(0).Replace("%%_DELETED_%%", getString("0310") + " <strong>" + DateAdd(DateInterval.Day, CDbl(gSettings.ExpDays), tDate).ToShortDateString() + " </strong>")
+                body(0) = body(0).Replace("%%_ARRIVED_%%", getString("0309") + " " + getString("0333") + " <strong>" + tDate.ToShortDateString() + " </strong>")
+                body(0) = body(0).Replace("%%_DELETED_%%", getString("0310") + " <strong>" + DateAdd(DateInterval.Day, CDbl(gSettings.ExpDays), tDate).ToShortDateString() + " </strong>")
 
                 'TEXT BUFFER
-                sgened(1) = sgened(1).Replace("%%_ARRIVED_%%", getString("0309") + " " + getString("0333") + " " + tDate.ToShortDateString())
-                sgened(1) = sgened(1).Replace("%%_DELETED_%%", getString("0310") + " " + DateAdd(DateInterval.Day, CDbl(gSettings.ExpDays), tDate).ToShortDateString())
+                body(1) = body(1).Replace("%%_ARRIVED_%%", getString("0309") + " " + getString("0333") + " " + tDate.ToShortDateString())
+                body(1) = body(1).Replace("%%_DELETED_%%", getString("0310") + " " + DateAdd(DateInterval.Day, CDbl(gSettings.ExpDays), tDate).ToShortDateString())
             End If
 
             'replace digest report configuration setting data for sender self filter and SCL filter
             If gSettings.FilterSCL = 0 Then
-                sgened(0) = sgened(0).Replace("%%_SCL_%%", getString("0311") + " " + getString("0313"))
-                sgened(1) = sgened(1).Replace("%%_SCL_%%", getString("0311") + " " + getString("0313"))
+                body(0) = body(0).Replace("%%_SCL_%%", getString("0311") + " " + getString("0313"))
+                body(1) = body(1).Replace("%%_SCL_%%", getString("0311") + " " + getString("0313"))
             Else
-                sgened(0) = sgened(0).Replace("%%_SCL_%%", getString("0311") + " " + gSettings.FilterSCL.ToString())
-                sgened(1) = sgened(1).Replace("%%_SCL_%%", getString("0311") + " " + gSettings.FilterSCL.ToString())
+                body(0) = body(0).Replace("%%_SCL_%%", getString("0311") + " " + gSettings.FilterSCL.ToString())
+                body(1) = body(1).Replace("%%_SCL_%%", getString("0311") + " " + gSettings.FilterSCL.ToString())
             End If
             If gSettings.FilterSame = True Then
-                sgened(0) = sgened(0).Replace("%%_SSR_FILTER_%%", getString("0312") + " " + getString("0314"))
-                sgened(1) = sgened(1).Replace("%%_SSR_FILTER_%%", getString("0312") + " " + getString("0314"))
+                body(0) = body(0).Replace("%%_SSR_FILTER_%%", getString("0312") + " " + getString("0314"))
+                body(1) = body(1).Replace("%%_SSR_FILTER_%%", getString("0312") + " " + getString("0314"))
             Else
-                sgened(0) = sgened(0).Replace("%%_SSR_FILTER_%%", getString("0312") + " " + getString("0315"))
-                sgened(1) = sgened(1).Replace("%%_SSR_FILTER_%%", getString("0312") + " " + getString("0315"))
+                body(0) = body(0).Replace("%%_SSR_FILTER_%%", getString("0312") + " " + getString("0315"))
+                body(1) = body(1).Replace("%%_SSR_FILTER_%%", getString("0312") + " " + getString("0315"))
             End If
 
             '-----
             'release message notice
             If gSettings.ShowLink <> "None" Then
-                sgened(0) = sgened(0).Replace("%%_RELEASE_MSG_%%", getString("0218"))
-                sgened(1) = sgened(1).Replace("%%_RELEASE_MSG_%%", getString("0217"))
+                body(0) = body(0).Replace("%%_RELEASE_MSG_%%", getString("0218"))
+                body(1) = body(1).Replace("%%_RELEASE_MSG_%%", getString("0217"))
             Else
-                sgened(0) = sgened(0).Replace("%%_RELEASE_MSG_%%", getString("0216"))
-                sgened(1) = sgened(1).Replace("%%_RELEASE_MSG_%%", getString("0216"))
+                body(0) = body(0).Replace("%%_RELEASE_MSG_%%", getString("0216"))
+                body(1) = body(1).Replace("%%_RELEASE_MSG_%%", getString("0216"))
             End If
-            sgened(0) = sgened(0).Replace("%%_VERSION_%%", My.Application.Info.Version.ToString)
-            sgened(1) = sgened(1).Replace("%%_VERSION_%%", My.Application.Info.Version.ToString)
+            body(0) = body(0).Replace("%%_VERSION_%%", My.Application.Info.Version.ToString)
+            body(1) = body(1).Replace("%%_VERSION_%%", My.Application.Info.Version.ToString)
 
             '----------
             'if we have the logo file, reference it from the HTML version
             If hasLogo Then
                 ' "cid:bannerLogo" must match the ContentId given to the logo resource in
                 ' sendDigest, or the image will not resolve.
-                sgened(0) = sgened(0).Replace("%%_LOGO_%%", "<div id='Logo'><img src='cid:bannerLogo' alt='' /></div>")
+                body(0) = body(0).Replace("%%_LOGO_%%", "<div id='Logo'><img src='cid:bannerLogo' alt='' /></div>")
             Else
-                sgened(0) = sgened(0).Replace("%%_LOGO_%%", String.Empty)
+                body(0) = body(0).Replace("%%_LOGO_%%", String.Empty)
             End If
 
-            Return sgened
+            Return body
         Catch ex As Exception
             postEvent("Digest.createMSGbody Error", ex.ToString, "error")
             Return Nothing      'flag that message body was not completed
@@ -933,7 +933,7 @@ Public NotInheritable Class clsDigest
     ''' <param name="testDate">start of the digest period</param>
     ''' <returns>true if any digest data was collected</returns>
     Private Function fillDigestData(ByRef DS As dsSpamDigest, ByVal FilterSCL As Integer, ByVal FilterSame As Boolean, ByVal testDate As Date) As Boolean
-        Dim EmlArchDT As DirectoryInfo
+        Dim archiveDir As DirectoryInfo
         Dim amsgFile() As FileInfo
         Dim head As EMLheaderD
         Dim msgFileInfo As FileInfo
@@ -947,9 +947,9 @@ Public NotInheritable Class clsDigest
         Dim digestRow As dsSpamDigest.tblDigestDataRow
 
         Try
-            EmlArchDT = New DirectoryInfo(localPaths.ArchiveFolderPath)
-            If EmlArchDT.Exists Then
-                amsgFile = EmlArchDT.GetFiles("*.EML", SearchOption.TopDirectoryOnly)
+            archiveDir = New DirectoryInfo(localPaths.ArchiveFolderPath)
+            If archiveDir.Exists Then
+                amsgFile = archiveDir.GetFiles("*.EML", SearchOption.TopDirectoryOnly)
                 'no archived messages
                 If amsgFile.Length < 1 Then
                     Return False
@@ -1083,12 +1083,12 @@ Public NotInheritable Class clsDigest
 
         Try
             ' The recipient address is escaped because it sits inside a Select filter string.
-            Dim escapeComprssUsr As String = EscapeApostrophe(sRecip)
-            Dim distAddrArr() As dsSpamDigest.tblUserListRow = CType(DS.tblUserList.Select("u_EmailTEST = '" + escapeComprssUsr + "'"), dsSpamDigest.tblUserListRow())
+            Dim recipFilter As String = EscapeApostrophe(sRecip)
+            Dim userRows() As dsSpamDigest.tblUserListRow = CType(DS.tblUserList.Select("u_EmailTEST = '" + recipFilter + "'"), dsSpamDigest.tblUserListRow())
 
             ' Each address is unique to one user row, and the first match supplies the user name.
-            If distAddrArr.Length > 0 Then
-                Dim userRow As dsSpamDigest.tblUserListRow = distAddrArr(0)
+            If userRows.Length > 0 Then
+                Dim userRow As dsSpamDigest.tblUserListRow = userRows(0)
                 Return userRow.u_Name.Trim
             End If
 
@@ -1122,16 +1122,16 @@ Public NotInheritable Class clsDigest
             If oSettings.UseCodepage Then encodingDetect = RFC2047Decoder.getEncodingFromEmail(filePath)
 
             Using EmlReader As New StreamReader(filePath, encodingDetect)
-                Dim lines As Integer = oSettings.MaxReadLines
+                Dim maxReadLines As Integer = oSettings.MaxReadLines
                 Dim line As String = String.Empty
-                Dim recipLoop As Integer = 1
+                Dim lineCount As Integer = 1
                 Dim headerCount As Integer = 0          'number of key header fields found
                 Dim headerMax As Integer = 4
                 Dim alreadyRead As Boolean = False      'skip reading when the next line was already read
 
                 If EmlReader.BaseStream.CanRead Then
                     ' The loop ends at the first blank line (end of headers), at end of file,
-                    ' after headerMax counted headers, or once recipLoop reaches MaxReadLines.
+                    ' after headerMax counted headers, or once lineCount reaches MaxReadLines.
                     ' Only To:, From:, Subject: and X-SCL: are counted. X-Sender and X-Receiver
                     ' lines are captured only if they come before the fourth counted header.
                     Do
@@ -1166,7 +1166,7 @@ Public NotInheritable Class clsDigest
                                 ' instead of calling ReadLine again. Without this flag, the header
                                 ' that follows a folded one would be skipped.
                                 line = EmlReader.ReadLine
-                                recipLoop += 1
+                                lineCount += 1
                                 alreadyRead = True
                                 'include folded continuation lines
                                 While line IsNot Nothing AndAlso line.Length > 0 AndAlso (Char.IsWhiteSpace(line, 0) OrElse line.StartsWith("=?"))
@@ -1176,31 +1176,31 @@ Public NotInheritable Class clsDigest
                                     ' down.
                                     head.fieldTO &= line
                                     line = EmlReader.ReadLine
-                                    recipLoop += 1
+                                    lineCount += 1
                                 End While
                                 headerCount += 1
                             ElseIf line.StartsWith("From:", StringComparison.CurrentCultureIgnoreCase) AndAlso line.Length > 6 Then
                                 head.fieldFROM = Trim(line.Substring(6))
                                 line = EmlReader.ReadLine
-                                recipLoop += 1
+                                lineCount += 1
                                 alreadyRead = True
                                 'include folded continuation lines
                                 While line IsNot Nothing AndAlso line.Length > 0 AndAlso (Char.IsWhiteSpace(line, 0) OrElse line.StartsWith("=?"))
                                     head.fieldFROM &= line
                                     line = EmlReader.ReadLine
-                                    recipLoop += 1
+                                    lineCount += 1
                                 End While
                                 headerCount += 1
                             ElseIf line.StartsWith("Subject:", StringComparison.CurrentCultureIgnoreCase) AndAlso line.Length > 9 Then
                                 head.fieldSUBJECT = Trim(line.Substring(9))
                                 line = EmlReader.ReadLine
-                                recipLoop += 1
+                                lineCount += 1
                                 alreadyRead = True
                                 'include folded continuation lines
                                 While line IsNot Nothing AndAlso line.Length > 0 AndAlso (Char.IsWhiteSpace(line, 0) OrElse line.StartsWith("=?"))
                                     head.fieldSUBJECT &= line
                                     line = EmlReader.ReadLine
-                                    recipLoop += 1
+                                    lineCount += 1
                                 End While
                                 headerCount += 1
                             ElseIf line.StartsWith("X-SCL:", StringComparison.CurrentCultureIgnoreCase) AndAlso line.Length > 7 Then
@@ -1209,9 +1209,9 @@ Public NotInheritable Class clsDigest
                                 head.fieldSCL = Trim(line.Substring(7))
                             End If
 
-                            recipLoop += 1
+                            lineCount += 1
                         End If
-                    Loop Until headerCount >= headerMax Or line Is Nothing Or recipLoop >= lines
+                    Loop Until headerCount >= headerMax Or line Is Nothing Or lineCount >= maxReadLines
                 End If
             End Using
 
@@ -1273,7 +1273,7 @@ Public NotInheritable Class clsDigest
             ' Spaces are removed, and ";" and "|" become commas. Only parts containing "@" are
             ' kept. Three entries where one lacks "@" yield two addresses.
             Dim s As String = sAddr.Trim.ToLower
-            Dim tIdx As New Generic.List(Of String)
+            Dim addrList As New Generic.List(Of String)
             If sAddr.Trim.Length > 0 Then
                 If InStr(s, " ") > 0 Then
                     'remove any spaces (causes an error in SMTP sending)
@@ -1290,18 +1290,18 @@ Public NotInheritable Class clsDigest
                     Dim recip1() As String = s.Split(","c)
                     For Each tRecip As String In recip1
                         If InStr(tRecip, "@") > 0 Then
-                            tIdx.Add(tRecip)
+                            addrList.Add(tRecip)
                         End If
                     Next
                 Else
                     If InStr(s, "@") > 0 Then
-                        tIdx.Add(s)
+                        addrList.Add(s)
                     End If
                 End If
                 ' Nothing, not an empty list, is returned when no usable address remains. Callers
                 ' test for Nothing.
-                If tIdx.Count > 0 Then
-                    Return tIdx
+                If addrList.Count > 0 Then
+                    Return addrList
                 End If
                 Return Nothing
             End If
@@ -1323,18 +1323,18 @@ Public NotInheritable Class clsDigest
         Try
             Dim allRows() As dsSpamDigest.tblUserListRow
             ' The name goes into a Select filter string, so apostrophes must be escaped first.
-            Dim _fullname As String = EscapeApostrophe(fullName)
+            Dim nameFilter As String = EscapeApostrophe(fullName)
             'default SMTP address of the user
-            Dim xxx() As dsSpamDigest.tblUserListRow = CType(DS.tblUserList.Select("u_Name = '" + _fullname + "' AND u_DefaultSMTP = True"), dsSpamDigest.tblUserListRow())
+            Dim defaultRows() As dsSpamDigest.tblUserListRow = CType(DS.tblUserList.Select("u_Name = '" + nameFilter + "' AND u_DefaultSMTP = True"), dsSpamDigest.tblUserListRow())
             ' A user without an override gets exactly one address: their primary SMTP address.
-            If xxx.Length > 0 Then
-                RV.Add(xxx(0).u_DigestTO)
+            If defaultRows.Length > 0 Then
+                RV.Add(defaultRows(0).u_DigestTO)
                 Return RV
             End If
 
-            xxx = Nothing
+            defaultRows = Nothing
             'else use the digest recipient(s) of the user
-            allRows = CType(DS.tblUserList.Select("u_Name = '" + _fullname + "'"), dsSpamDigest.tblUserListRow())
+            allRows = CType(DS.tblUserList.Select("u_Name = '" + nameFilter + "'"), dsSpamDigest.tblUserListRow())
             If allRows.Length > 0 Then
                 ' Otherwise the first row's u_DigestTO is used. That is the override list if one
                 ' is defined, or a secondary address when the primary was excluded. Nothing is
@@ -1343,7 +1343,7 @@ Public NotInheritable Class clsDigest
                 Return RV
             End If
 
-            postEvent("Digest.getMsgRecip Error", "No recipient address found for " & _fullname, "error")
+            postEvent("Digest.getMsgRecip Error", "No recipient address found for " & nameFilter, "error")
             Return Nothing
 
         Catch ex As Exception
