@@ -1088,8 +1088,7 @@ Public NotInheritable Class clsDigest
 
             ' Each address is unique to one user row, and the first match supplies the user name.
             If userRows.Length > 0 Then
-                Dim userRow As dsSpamDigest.tblUserListRow = userRows(0)
-                Return userRow.u_Name.Trim
+                Return userRows(0).u_Name.Trim
             End If
 
             If oSettings.WritePollEvents Then
@@ -1287,8 +1286,7 @@ Public NotInheritable Class clsDigest
                 End If
                 If s.Contains(",") Then
                     'list
-                    Dim recip1() As String = s.Split(","c)
-                    For Each tRecip As String In recip1
+                    For Each tRecip As String In s.Split(","c)
                         If InStr(tRecip, "@") > 0 Then
                             addrList.Add(tRecip)
                         End If

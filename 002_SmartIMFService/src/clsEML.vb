@@ -346,9 +346,7 @@ evalEnd:
                 emlQ.Clear()
                 Dim archiveDir As New DirectoryInfo(localPaths.ArchiveFolderPath)
                 If archiveDir.Exists Then
-                    Dim emlFiles() As FileInfo = archiveDir.GetFiles("*.EML", SearchOption.TopDirectoryOnly)
-
-                    For Each emlFile As FileInfo In emlFiles
+                    For Each emlFile As FileInfo In archiveDir.GetFiles("*.EML", SearchOption.TopDirectoryOnly)
                         emlQ.Enqueue(emlFile.Name)
                     Next
                 Else
@@ -387,8 +385,7 @@ Public NotInheritable Class clsMsgExpiry
             End If
 
             If archiveFull.Exists Then
-                Dim files() As FileInfo = archiveFull.GetFiles("*.tmp", SearchOption.TopDirectoryOnly)
-                For Each f As FileInfo In files
+                For Each f As FileInfo In archiveFull.GetFiles("*.tmp", SearchOption.TopDirectoryOnly)
                     If f.LastWriteTime < deleteDate Then
                         File.Delete(f.FullName)
                     End If
@@ -418,8 +415,7 @@ Public NotInheritable Class clsMsgExpiry
             Dim stopTimeSeconds As Double = 1
 
             Try
-                Dim stopTime As DateTime = DateTime.Now
-                Dim ts As TimeSpan = stopTime.Subtract(start)
+                Dim ts As TimeSpan = DateTime.Now.Subtract(start)
                 stopTimeSeconds = Math.Round(ts.TotalSeconds, 1)
             Catch ex As Exception
                 postEvent("MsgExpiry.expireMsgs() Processing Time Calculation Error", ex.ToString, "error")

@@ -87,8 +87,7 @@ Public NotInheritable Class clsImportRules
                     For Each crwr As String In currentWhitelistChanges
                         ' Apostrophes are escaped because both parts are placed inside quoted
                         ' literals in the Select filters below; the rows store them as given.
-                        Dim escapedcrwr As String = EscapeApostrophe(crwr)
-                        Dim escapedParts() As String = escapedcrwr.Split("|"c)
+                        Dim escapedParts() As String = EscapeApostrophe(crwr).Split("|"c)
                         Dim crwrParts() As String = crwr.Split("|"c)
 
                         ' Rows added earlier in this loop are searched too, so an entry repeated

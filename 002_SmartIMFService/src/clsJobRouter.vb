@@ -480,8 +480,7 @@ Public NotInheritable Class clsJobRouter
         Dim hrsStrList As New List(Of String)
 
         Try
-            Dim arHrs() As String = sHours.Split(CChar("|"))
-            For Each sH As String In arHrs
+            For Each sH As String In sHours.Split(CChar("|"))
                 If sH.Trim.Length > 0 Then
                     hrsStrList.Add(sH)
                 End If

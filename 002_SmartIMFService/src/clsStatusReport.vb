@@ -47,9 +47,7 @@ Public NotInheritable Class clsStatusReport
                 If InStr(toAddress, ";", CompareMethod.Text) > 0 Then toAddress = toAddress.Replace(";", ",")
 
                 If toAddress.Contains(",") Then
-                    Dim addressArray() As String = toAddress.Split(",".ToCharArray, StringSplitOptions.RemoveEmptyEntries)
-
-                    For Each address As String In addressArray
+                    For Each address As String In toAddress.Split(",".ToCharArray, StringSplitOptions.RemoveEmptyEntries)
                         message.To.Add(address)
                     Next
                 Else
@@ -66,8 +64,7 @@ Public NotInheritable Class clsStatusReport
             If Directory.Exists(localPaths.ArchiveFolderPath) Then
                 ' Only .EML files directly in the archive folder are counted. A missing folder
                 ' gives a count of 0.
-                Dim msgFiles() As String = Directory.GetFiles(localPaths.ArchiveFolderPath, "*.EML", SearchOption.TopDirectoryOnly)
-                counter = msgFiles.Length
+                counter = Directory.GetFiles(localPaths.ArchiveFolderPath, "*.EML", SearchOption.TopDirectoryOnly).Length
             End If
 
             ' use the embedded resource for the HTML doc
