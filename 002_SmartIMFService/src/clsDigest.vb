@@ -61,7 +61,7 @@ Public NotInheritable Class clsDigest
             postEvent("Spam Digest Job", "Started. Notify Job Type: " & isNotify.ToString, "info")
         End If
 
-        Dim currentDigestData As DateTime = Nothing
+        Dim currentDigestDate As DateTime = Nothing
         'TOTAL NUMBER of distinct user names in the digest data
         Dim totalUsers As Integer = 0
         'List of recipients that have copies sent to for all full digest messages
@@ -231,14 +231,14 @@ Public NotInheritable Class clsDigest
                 'decide which type (notify or daily collection) of data to collect
                 If isNotify Then
                     'time of last digest notify job
-                    currentDigestData = prevNotifyTime
+                    currentDigestDate = prevNotifyTime
                 Else
                     'just do previous full day of data
-                    currentDigestData = DateAdd(DateInterval.Day, -1, Today)
+                    currentDigestDate = DateAdd(DateInterval.Day, -1, Today)
                 End If
 
                 'no previous date of digest notification query is possible
-                If currentDigestData = Date.MinValue Then
+                If currentDigestDate = Date.MinValue Then
                     ' A notify job started without prevNotifyTime still has Date.MinValue, leaving
                     ' no start point for the query.
                     If oSettings.WritePollEvents Then
@@ -249,10 +249,10 @@ Public NotInheritable Class clsDigest
                 End If
 
                 'prepare the digest entries from the archived messages
-                If Not fillDigestData(DS, gSettings.FilterSCL, gSettings.FilterSame, currentDigestData) Then
+                If Not fillDigestData(DS, gSettings.FilterSCL, gSettings.FilterSame, currentDigestDate) Then
                     ' No digest rows means no mail at all, including the combined copy.
                     If oSettings.WritePollEvents Then
-                        postEvent(getString("0190"), getString("0303") & " " & currentDigestData.ToShortDateString & ". " & getString("0304"), "info")
+                        postEvent(getString("0190"), getString("0303") & " " & currentDigestDate.ToShortDateString & ". " & getString("0304"), "info")
                     End If
                     RaiseEvent doneWork()
                     Exit Sub
@@ -349,7 +349,7 @@ Public NotInheritable Class clsDigest
 
                         'PREPARE INDIVIDUAL USER DIGEST MESSAGE
                         If Not gSettings.CConly Then
-                            msgBody = createMSGbody(tempUser, currentDigestData, gSettings, hasDigestLogo)
+                            msgBody = createMSGbody(tempUser, currentDigestDate, gSettings, hasDigestLogo)
                             msgBody(0) = msgBody(0).Replace("%%_ENTRY_%%", spamRows(0))
                             msgBody(1) = msgBody(1).Replace("%%_ENTRY_%%", spamRows(1))
 
@@ -372,7 +372,7 @@ Public NotInheritable Class clsDigest
                 If combinedRecipients IsNot Nothing AndAlso combinedRows(0).Length > 1 Then
                     ' The combined copy uses the same template, with a fixed heading string in
                     ' place of a user name.
-                    msgBody = createMSGbody(getString("0332"), currentDigestData, gSettings, hasDigestLogo)
+                    msgBody = createMSGbody(getString("0332"), currentDigestDate, gSettings, hasDigestLogo)
                     msgBody(0) = msgBody(0).Replace("%%_ENTRY_%%", combinedRows(0))
                     msgBody(1) = msgBody(1).Replace("%%_ENTRY_%%", combinedRows(1))
 
@@ -406,7 +406,7 @@ Public NotInheritable Class clsDigest
                 If oSettings.WritePollEvents Then
                     'summary information about this sending cycle
                     msg = String.Empty
-                    msg &= "From Date/Time: " & currentDigestData.ToString & vbCrLf
+                    msg &= "From Date/Time: " & currentDigestDate.ToString & vbCrLf
                     msg &= "To Date/Time: " & Now.ToString & vbCrLf & vbCrLf
                     msg &= "Notify Digest: " & isNotify.ToString & vbCrLf
                     msg &= "Show Subject: " & gSettings.ShowSubject.ToString & vbCrLf
